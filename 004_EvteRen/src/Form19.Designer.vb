@@ -270,7 +270,7 @@ Partial Class Form19
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.BackColor = System.Drawing.Color.White
         Me.CancelButton = Me.cbtnCancel
-        Me.ClientSize = New System.Drawing.Size(560, 307)
+        Me.ClientSize = New System.Drawing.Size(560, 362)
         Me.Cursor = System.Windows.Forms.Cursors.Default
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.lblCurrentStatus)
