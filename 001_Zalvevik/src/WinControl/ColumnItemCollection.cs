@@ -5,7 +5,6 @@ using System.Windows.Forms;
 using System.ComponentModel;
 
 using Zalvevik.Conversion;
-using Zalvevik.UI;
 
 namespace Zalvevik.WinControl
 {

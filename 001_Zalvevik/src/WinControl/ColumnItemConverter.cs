@@ -6,7 +6,6 @@ using System.Reflection;
 using System.Security.Permissions;
 using System.Windows.Forms;
 using Zalvevik.Conversion;
-using Zalvevik.UI;
 
 namespace Zalvevik.WinControl
 {

@@ -14,8 +14,6 @@ using System.Drawing;
 using System.Drawing.Drawing2D;
 using System.Windows.Forms;
 using Zalvevik.Drawing;
-using Zalvevik.Drawing.Theme;
-using Zalvevik.Cryptography;
 using System.ComponentModel.Design;
 
 namespace Zalvevik.WinControl

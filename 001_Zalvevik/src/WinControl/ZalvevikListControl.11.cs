@@ -19,7 +19,6 @@ using System.Security;
 using Zalvevik.Drawing;
 using Zalvevik.WinControl;
 
-using proTrackM.Themes;
 
 
 namespace Zalvevik.WinControl

@@ -21,10 +21,6 @@ using System.Windows.Forms;
 using Zalvevik;
 using Zalvevik.Conversion;
 using Zalvevik.Drawing;
-using Zalvevik.Windows;
-using Zalvevik.Win32;
-using Zalvevik.WinControl.Serialization;
-using Zalvevik.WinControl.Design;
 
 #endregion 
 
@@ -34,41 +30,6 @@ namespace Zalvevik.WinControl
 
   public partial class ZalvevikListControl : zalvevikControl
   {
-    #region Event declares
-
-    /// <summary>
-    /// Handler signatures for the control's events, each taking the sender and its own argument
-    /// type.
-    /// </summary>
-    public delegate void EventListMouseOverEventHandler(object sender, ListMouseOverEventArgs e);
-    public delegate void AfterColumnSortEventHandler(object sender, AfterColumnSortEventArgs e);
-    public delegate void BeforeColumnSortEventHandler(object sender, BeforeColumnSortEventArgs e);
-    /// <summary>
-    /// Represents the method that handles the change event of a control.
-    /// </summary>
-    public delegate void EventChangeEventHandler(object sender, ChangeEventArgs e);
-    public delegate void EventCheckClickEventHandler(object sender, CheckEventArgs e);
-    /// <summary>
-    /// Represents the method that handles Drop-List events in the control.
-    /// </summary>
-    public delegate void EventDropListEventHandler(object sender, DropListEventArgs e);
-    /// <summary>
-    /// Header Click event handler.
-    /// </summary>
-    public delegate void EventHeaderClickEventHandler(object sender, ColumnEventArgs e);
-    /// <summary>
-    /// Header Double Click event handler.
-    /// </summary>
-    public delegate void EventHeaderDoubleClickEventHandler(object sender, ColumnEventArgs e);
-    /// <summary>
-    /// NodeClick event handler.
-    /// </summary>
-    public delegate void EventNodeClickEventHandler(object sender, NodeClickEventArgs e);
-    /// <summary>
-    /// NodeDoubleClick event handler.
-    /// </summary>
-    public delegate void EventNodeDoubleClickEventHandler(object sender, NodeDoubleClickEventArgs e);
-    #endregion 
 
     #region SRV_PaintText
     /// <summary>
@@ -92,7 +53,7 @@ namespace Zalvevik.WinControl
       ContentAlignment caTextAlign = ContentAlignment.MiddleLeft;
 
       strFormat.HotkeyPrefix = HotkeyPrefix.None;
-      iLevel = GetLevel(objItem);
+      iLevel = GetLevel(objItem, 0);
       bIsSelected = GetItemSelected(objItem);
       // ListView mode: a top-level row gets no level indent. A child that has children is indented
       // by its full level. A leaf child is indented one level less and then shifted through

@@ -20,8 +20,6 @@ namespace Zalvevik.WinControl
 	using System.Windows.Forms;
 	using Zalvevik;
 	using Zalvevik.Drawing;
-	using Zalvevik.Serialization;
-	using Zalvevik.UtilFunctions;
 
 	#region zalvevikListControl
 

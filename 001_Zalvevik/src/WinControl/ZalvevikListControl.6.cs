@@ -132,7 +132,7 @@ namespace Zalvevik.WinControl
                     if(bDragLine == true && !objNode.LockHeight && !this.LockLineHeight)
                     {
                         // mouse in a line sizer
-                        pt = new Point(this.GetListItemsRectangle().X + (this.PreColumnType == enumPreType.None ? 0 : this.PreColumnWidth), rcCellLine.Bottom);
+                        pt = new Point(this.GetListItemsRectangle().X + (this.PreColumnType == enumPreColumnType.None ? 0 : this.PreColumnWidth), rcCellLine.Bottom);
                         PaintHorzReversibleLine(pt);
                         this.m_enumDragStatus = enumDragStatus.LineItem;
                         this.m_ptLastPoint = pt;
@@ -194,7 +194,7 @@ namespace Zalvevik.WinControl
                             }
                             else if(objNode.Header == true)
                             {
-                                if(this.PreColumnType != enumPreType.None)
+                                if(this.PreColumnType != enumPreColumnType.None)
                                 {
                                     // The line rectangle is narrowed past the pre column. For
                                     // example, a line at X 0 with width 300 and PreColumnWidth 20
@@ -212,7 +212,7 @@ namespace Zalvevik.WinControl
                             }
                             else
                             {
-                                if(this.PreColumnType != enumPreType.None)
+                                if(this.PreColumnType != enumPreColumnType.None)
                                 {
                                     rcCellLine.Offset(this.PreColumnWidth, 0);
                                     rcCellLine.Width -= this.PreColumnWidth;
@@ -374,7 +374,7 @@ namespace Zalvevik.WinControl
                         }
                         else if(objNode.Header)
                         {
-                            if(PreColumnType != enumPreType.None)
+                            if(PreColumnType != enumPreColumnType.None)
                             {
                                 rcCellLine.Offset(PreColumnWidth, 0);
                                 rcCellLine.Width -= PreColumnWidth;
@@ -389,7 +389,7 @@ namespace Zalvevik.WinControl
                         }
                         else
                         {
-                            if(PreColumnType != enumPreType.None)
+                            if(PreColumnType != enumPreColumnType.None)
                             {
                                 rcCellLine.Offset(PreColumnWidth, 0);
                                 rcCellLine.Width -= PreColumnWidth;

@@ -26,8 +26,8 @@ namespace Zalvevik.WinControl {
         /// next paint. TitleHeight is the only one that checks its input, and none of them skip the
         /// repaint when the value is unchanged.
         /// </summary>
-        [Description("Determines the border type for the title section."), DefaultValue(typeof(zalvevikControl.enumBorderType), "RaisedThin"), Category("Title")]
-        public zalvevikControl.enumBorderType TitleBorder {
+        [Description("Determines the border type for the title section."), DefaultValue(typeof(enumBorderType), "RaisedThin"), Category("Title")]
+        public enumBorderType TitleBorder {
             get {
                 return m_enumTitleBorder;
             }
@@ -37,8 +37,8 @@ namespace Zalvevik.WinControl {
             }
         }
 
-        [Description("Determines the pattern used to paint the background of the title section."), DefaultValue(typeof(zalvevikControl.enumFillType), "Solid"), Category("Title")]
-        public zalvevikControl.enumFillType TitleFillType {
+        [Description("Determines the pattern used to paint the background of the title section."), DefaultValue(typeof(enumFillType), "Solid"), Category("Title")]
+        public enumFillType TitleFillType {
             get {
                 return m_enumTitleFillType;
             }
@@ -192,7 +192,7 @@ namespace Zalvevik.WinControl {
         }
 
         [Localizable(true), Bindable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), Browsable(false), EditorBrowsable(EditorBrowsableState.Never)]
-        public ContentAlignment ConvertAlignment(zalvevikControl.enumAlignment enumAlign, ContentAlignment alignDefault) {
+        public ContentAlignment ConvertAlignment(enumAlignment enumAlign, ContentAlignment alignDefault) {
             if (enumAlign == enumAlignment.Default) {
                 return alignDefault;
             }
@@ -488,7 +488,7 @@ namespace Zalvevik.WinControl {
         }
 
         [EditorBrowsable(EditorBrowsableState.Never), Bindable(false), Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), Localizable(true)]
-        public void SetBorder(zalvevikControl.enumBorderType enumBorder, Color clrColor) {
+        public void SetBorder(enumBorderType enumBorder, Color clrColor) {
             this.m_enumBorderType = enumBorder;
             this.m_clrBorderColor = clrColor;
         }

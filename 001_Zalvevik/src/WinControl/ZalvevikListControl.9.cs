@@ -16,8 +16,6 @@ using System.Drawing.Drawing2D;
 using System.Drawing.Text;
 using ContentAlignment = System.Drawing.ContentAlignment;
 
-using Zalvevik.Diagnostics;
-using Zalvevik.Data;
 using Zalvevik.Drawing;
 
 namespace Zalvevik.WinControl {

@@ -70,7 +70,7 @@ namespace Zalvevik.WinControl
 		/// Paired with m_nMouseColHeader to remember which header column the mouse is over and in
 		/// what state, so SetColumnHeader repaints only on a real change.
 		/// </summary>
-		private enumColHeaderStatus m_enumColHeaderStatus = enumColHeaderStatus.Normal;
+		private enumColHeaderStatus m_enumColHeaderStatus = enumColHeaderStatus.None;
 		private enumSelectedStyle m_enumSelectedStyle = enumSelectedStyle.Highlight;
 		private TextImageRelation m_enumTextImageRelation = TextImageRelation.ImageBeforeText;
 		private enumLineType m_enumLineType = enumLineType.None;
@@ -158,6 +158,10 @@ namespace Zalvevik.WinControl
 
 		#region Events
 		//	classifies ListMouseOver event
+		/// <summary>
+		/// Handler signatures for the control's events, each taking the sender and its own argument
+		/// type.
+		/// </summary>
 		public delegate void EventListMouseOverEventHandler(object sender, ListMouseOverEventArgs e);
 		/// <summary>
 		/// Handlers are combined into m_eventListMouseOver; removing a handler that was never added
@@ -170,6 +174,9 @@ namespace Zalvevik.WinControl
 		}
 
 		//	classifies ItemChange event
+		/// <summary>
+		/// Represents the method that handles the change event of a control.
+		/// </summary>
 		public delegate void EventChangeEventHandler(object sender, ChangeEventArgs e);
 		public event EventChangeEventHandler EventChange
 		{
@@ -186,6 +193,9 @@ namespace Zalvevik.WinControl
 		}
 
 		//	classifies ItemDrop event
+		/// <summary>
+		/// Represents the method that handles Drop-List events in the control.
+		/// </summary>
 		public delegate void EventDropListEventHandler(object sender, DropListEventArgs e);
 		public event EventDropListEventHandler EventDropList
 		{
@@ -194,6 +204,9 @@ namespace Zalvevik.WinControl
 		}
 
 		//	classifies HeaderClick event
+		/// <summary>
+		/// Header Click event handler.
+		/// </summary>
 		public delegate void EventHeaderClickEventHandler(object sender, ColumnEventArgs e);
 		public event EventHeaderClickEventHandler EventHeaderClick
 		{
@@ -202,6 +215,9 @@ namespace Zalvevik.WinControl
 		}
 
 		//	classifies HeaderDoubleClick event
+		/// <summary>
+		/// Header Double Click event handler.
+		/// </summary>
 		public delegate void EventHeaderDoubleClickEventHandler(object sender, ColumnEventArgs e);
 		public event EventHeaderDoubleClickEventHandler EventHeaderDoubleClick
 		{
@@ -210,6 +226,9 @@ namespace Zalvevik.WinControl
 		}
 
 		//	classifies ItemClick event
+		/// <summary>
+		/// NodeClick event handler.
+		/// </summary>
 		public delegate void EventNodeClickEventHandler(object sender, NodeClickEventArgs e);
 		public event EventNodeClickEventHandler EventNodeClick
 		{
@@ -218,6 +237,9 @@ namespace Zalvevik.WinControl
 		}
 
 		//	classifies ItemDoubleClick event
+		/// <summary>
+		/// NodeDoubleClick event handler.
+		/// </summary>
 		public delegate void EventNodeDoubleClickEventHandler(object sender, NodeDoubleClickEventArgs e);
 		public event EventNodeDoubleClickEventHandler EventNodeDoubleClick
 		{
