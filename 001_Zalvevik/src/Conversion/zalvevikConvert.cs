@@ -409,9 +409,7 @@ namespace Zalvevik.Conversion {
 		///</returns>
 		public static enumAlignment StringToAlignment(string strValue) {
 		enumAlignment aln = enumAlignment.Default;
-		// The text is upper-cased once here, and the later ToUpper calls give the same text; there
-		// is no MIDDLECENTER branch, so "MiddleCenter" returns enumAlignment.Default rather than
-		// enumAlignment.MiddleCenter.
+		// The text is upper-cased once here, and the later ToUpper calls give the same text.
 		strValue = strValue.ToUpper();
 			if (strValue.ToUpper() == "BOTTOMLEFT") {aln = enumAlignment.BottomLeft;}
 			else if (strValue.ToUpper() == "BOTTOMRIGHT") {aln = enumAlignment.BottomRight;}
@@ -421,6 +419,7 @@ namespace Zalvevik.Conversion {
 			else if (strValue.ToUpper() == "TOPLEFT") {aln = enumAlignment.TopLeft;}
 			else if (strValue.ToUpper() == "TOPRIGHT") {aln = enumAlignment.TopRight;}
 			else if (strValue.ToUpper() == "TOPCENTER") {aln = enumAlignment.TopCenter;}
+			else if (strValue.ToUpper() == "MIDDLECENTER") {aln = enumAlignment.MiddleCenter;}
 			return aln;
 		}
 

@@ -69,7 +69,7 @@ namespace Zalvevik.WinControl
 		public string XMLString()
 		{
 			// Set the root values.
-			string strRet = "<?xml version=\"1.0\" encoding=\"iso-8859-1\" ?>" + 
+			string strRet = "<?xml version=\"1.0\" encoding=\"utf-8\" ?>" + 
 				"<zalvevikColumnItemXML>\r\n" +
 				"<VER>1</VER>\r\n";
 			

@@ -2,7 +2,8 @@
  * The child list of a node item, or the top-level list of a list control. Items added to a node's
  * collection get that node as their parent; items added to the control's collection get the
  * control, and the first of them becomes the control's top row. Each change is reported through
- * the item's NotifyChange and repaints the control. Sort orders the items by the cells of the
+ * the item's NotifyChange, and each change, or change of an item's properties (such as Expand),
+ * repaints the control. Sort orders the items by the cells of the
  * given columns, compared by each column's data type, and raises Sorted with the direction.
  */
 using System;
@@ -115,7 +116,13 @@ namespace Zalvevik.WinControl
 				if (m_objControl != null && m_objControl.TopNodeItem == null)
 					m_objControl.TopNodeItem = objItem;
 			}
+			objItem.PropertyChanged += OnItemPropertyChanged;
 			objItem.NotifyChange(objItem, zalvevikNodeItem.ChangeType.Insert);
+			Repaint();
+		}
+
+		private void OnItemPropertyChanged(zalvevikNodeItem objItem, zalvevikNodeItem.Property enumProperty)
+		{
 			Repaint();
 		}
 

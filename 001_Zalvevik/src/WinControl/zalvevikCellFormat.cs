@@ -549,7 +549,7 @@ namespace Zalvevik.WinControl
             // Starts with an XML declaration, the zalvevikCellFormatXML root and a VER element
             // holding 1, then appends each format's CELLFORMAT element in list order; an empty
             // collection gives just the root and VER.
-            strXML = "<?xml version=\"1.0\" encoding=\"iso-8859-1\" ?><zalvevikCellFormatXML>\r\n<VER>1</VER>\r\n";
+            strXML = "<?xml version=\"1.0\" encoding=\"utf-8\" ?><zalvevikCellFormatXML>\r\n<VER>1</VER>\r\n";
             for (i=0; i < List.Count; i++)
             {
                 zalvevikCellFormat cellFormat;

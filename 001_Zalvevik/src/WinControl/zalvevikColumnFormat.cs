@@ -217,7 +217,7 @@ namespace Zalvevik.WinControl
     public System.Drawing.Color ForeColor
     {
       get { return m_clrForeColor; }
-      set { if (m_clrForeColor != value) { m_clrForeColor = value; OnPropertyChanged(Property.BackColor); } }
+      set { if (m_clrForeColor != value) { m_clrForeColor = value; OnPropertyChanged(Property.ForeColor); } }
     }
 
     [DefaultValue(enumAlignment.Default), Category("Cell"), Description("Determines the image alignment for the cell.")]

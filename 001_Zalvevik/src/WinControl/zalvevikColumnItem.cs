@@ -285,7 +285,7 @@ namespace Zalvevik.WinControl
 				if (m_clrForeColor != value)
 				{
 					m_clrForeColor = value;
-					OnPropertyChanged(Property.BackColor);
+					OnPropertyChanged(Property.ForeColor);
 				}
 			}
 		}

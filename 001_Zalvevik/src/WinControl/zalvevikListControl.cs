@@ -33,7 +33,7 @@ namespace Zalvevik.WinControl
 		private int m_nPrintColWidth = 0;
 		private int m_nDelta = 0;
 		private int m_nDragOffset = 0;
-		private int m_nCustomHeaderHeight = -1;
+		private int m_nCustomHeaderHeight = 0;
 		
 		private bool m_bDisplayTitle = false;
 		private bool m_bHorzGridLines = false;
@@ -58,7 +58,7 @@ namespace Zalvevik.WinControl
 		private enumHorzScrollType m_enumHorzScrollType = enumHorzScrollType.Indent;
 		private enumItemHeightType m_enumItemHeightType = enumItemHeightType.Fixed;
 		private enumArrowAlign m_enumArrowAlign = enumArrowAlign.Right;
-		private enumSortDirection m_enumSortDirection = enumSortDirection.None;
+		private enumSortDirection m_enumSortDirection = enumSortDirection.Ascend;
 		private enumDragStatus m_enumDragStatus = enumDragStatus.None;
 		/// <summary>
 		/// Direction in which the range selection grew from its anchor; None means no range has
@@ -617,7 +617,6 @@ namespace Zalvevik.WinControl
 				{
 					if( (nOffset >= nXScroll) && Columns[nCol].Visible)
 					{
-						nLastVisibleCol = nCol;
 						nWidth = Columns[nCol].Width;
 						rcItem.X += nPosX;
 						rcItem.Width = nWidth;

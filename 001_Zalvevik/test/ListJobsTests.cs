@@ -1,0 +1,167 @@
+using System;
+using System.Drawing;
+using System.Reflection;
+using System.Windows.Forms;
+using Xunit;
+using Zalvevik.Example;
+using Zalvevik.WinControl;
+
+namespace Zalvevik.Tests
+{
+	/// <summary>
+	/// The list control's jobs, tried with the pointer and keys on the example's window.
+	/// </summary>
+	public class ListJobsTests : IDisposable
+	{
+		private const int ItemsTop = 50; // the example's title (26) and header (24)
+		private const int HeaderY = 38;
+		private const int CheckX = 407; // middle of the Done column, stretched to the right edge
+		private readonly ExampleForm m_objForm = new ExampleForm();
+		private readonly int m_nRowHeight;
+
+		public ListJobsTests()
+		{
+			m_objForm.StartPosition = FormStartPosition.Manual;
+			m_objForm.Location = Point.Empty;
+			m_objForm.Show();
+			UserInput.Pump();
+			using (Graphics g = List.CreateGraphics())
+				m_nRowHeight = List.LineItemHeight(g, List.Nodes[0]);
+		}
+
+		public void Dispose()
+		{
+			m_objForm.Dispose();
+		}
+
+		private ExampleList List { get { return m_objForm.List; } }
+
+		private int RowY(int nRow)
+		{
+			return ItemsTop + nRow * m_nRowHeight + m_nRowHeight / 2;
+		}
+
+		private string Order()
+		{
+			string strOrder = "";
+			foreach (zalvevikNodeItem objNode in List.Nodes)
+				strOrder += objNode[0] + " ";
+			return strOrder.Trim();
+		}
+
+		[Fact]
+		public void NodeExpandsAndCollapsesByPlusBoxDoubleClickAndEnter()
+		{
+			zalvevikNodeItem objLibrary = List.Nodes[0];
+			UserInput.Click(List, 10, RowY(0));
+			Assert.True(objLibrary.IsExpanded);
+			UserInput.Click(List, 10, RowY(0));
+			Assert.False(objLibrary.IsExpanded);
+
+			UserInput.Click(List, 100, RowY(0), null, 2);
+			Assert.True(objLibrary.IsExpanded);
+
+			UserInput.Key("Return");
+			Assert.False(objLibrary.IsExpanded);
+		}
+
+		[Fact]
+		public void HeaderClickSortsByNumberThenReversesAndCanBeCancelled()
+		{
+			int nAfter = 0;
+			bool bCancel = false;
+			List.BeforeColumnSort += delegate(object s, BeforeColumnSortEventArgs e) { e.AllowSort = !bCancel; };
+			List.AfterColumnSort += delegate(object s, AfterColumnSortEventArgs e) { Assert.Equal(new[] { 1 }, e.Columns); nAfter++; };
+
+			UserInput.Click(List, 250, HeaderY);
+			Assert.Equal("Tests Demo Library", Order()); // 35 80 120: by number, not by text
+			UserInput.Click(List, 250, HeaderY);
+			Assert.Equal("Library Demo Tests", Order());
+			Assert.Equal(2, nAfter);
+
+			bCancel = true;
+			UserInput.Click(List, 250, HeaderY);
+			Assert.Equal("Library Demo Tests", Order());
+			Assert.Equal(2, nAfter);
+		}
+
+		[Fact]
+		public void ClicksAndKeysSelectAndMoveTheCurrentNode()
+		{
+			zalvevikNodeItem objCurrent = null;
+			List.Change += delegate(object s, ChangeEventArgs e) { objCurrent = e.Item; };
+			UserInput.Click(List, 10, RowY(0)); // Library expanded: Library, Painting, Printing, Conversion, Demo, Tests
+			zalvevikNodeItem[] arrRows = { List.Nodes[0], List.Nodes[0].Nodes[0], List.Nodes[0].Nodes[1], List.Nodes[0].Nodes[2], List.Nodes[1], List.Nodes[2] };
+
+			UserInput.Click(List, 100, RowY(1));
+			Assert.Same(arrRows[1], objCurrent);
+			UserInput.Click(List, 100, RowY(3), "ctrl");
+
+			Assert.True(arrRows[1].Selected && arrRows[3].Selected && !arrRows[2].Selected);
+			UserInput.Click(List, 100, RowY(5), "shift");
+			Assert.False(arrRows[0].Selected || arrRows[1].Selected || arrRows[2].Selected);
+			Assert.True(arrRows[3].Selected && arrRows[4].Selected && arrRows[5].Selected);
+
+			UserInput.Click(List, 100, RowY(2));
+			UserInput.Key("Down");
+			Assert.Same(arrRows[3], objCurrent);
+			UserInput.Key("Up");
+			Assert.Same(arrRows[2], objCurrent);
+			UserInput.Key("Next");
+			Assert.Same(arrRows[5], objCurrent);
+			UserInput.Key("Prior");
+			Assert.Same(arrRows[0], objCurrent);
+			UserInput.Key("ctrl+End");
+			Assert.Same(arrRows[5], objCurrent);
+			UserInput.Key("ctrl+Home");
+			Assert.Same(arrRows[0], objCurrent);
+		}
+
+		[Fact]
+		public void CheckBoxCellTogglesInItsColumn()
+		{
+			int nColumn = -1;
+			List.CheckClick += delegate(object s, CheckEventArgs e) { nColumn = e.Column; };
+			zalvevikNodeItem objTests = List.Nodes[2];
+
+			UserInput.Click(List, CheckX, RowY(2));
+			Assert.Equal("1", objTests[2]);
+			Assert.Equal(2, nColumn);
+			UserInput.Click(List, CheckX, RowY(2));
+			Assert.Equal("0", objTests[2]);
+
+			UserInput.Click(List, CheckX + 40, RowY(2)); // beside the box
+			Assert.Equal("0", objTests[2]);
+		}
+
+		[Fact]
+		public void EventsReportTheColumnUnderThePointerAndHeaderEdgeResizes()
+		{
+			int nNodeClick = -1, nDoubleClick = -1, nHeaderClick = -1, nOver = -1;
+			zalvevikNodeItem objDropped = null;
+			List.NodeClick += delegate(object s, NodeClickEventArgs e) { nNodeClick = e.Column; };
+			List.NodeDoubleClick += delegate(object s, NodeDoubleClickEventArgs e) { nDoubleClick = e.Column; };
+			List.HeaderClick += delegate(object s, ColumnEventArgs e) { nHeaderClick = e.Column; };
+			List.ListMouseOver += delegate(object s, ListMouseOverEventArgs e) { nOver = e.Column; };
+			List.DropList += delegate(object s, DropListEventArgs e) { objDropped = e.Item; };
+
+			UserInput.Click(List, 250, RowY(2));
+			Assert.Equal(1, nNodeClick);
+			UserInput.Click(List, 250, RowY(2), null, 2);
+			Assert.Equal(1, nDoubleClick);
+			UserInput.Click(List, 350, HeaderY);
+			Assert.Equal(2, nHeaderClick);
+			UserInput.MoveTo(List, 100, RowY(1));
+			UserInput.MoveTo(List, 360, RowY(1));
+			Assert.Equal(2, nOver);
+
+			UserInput.Drag(List, 220, HeaderY, 260, HeaderY);
+			Assert.Equal(260, List.Columns[0].Width);
+
+			Point ptDrop = List.PointToScreen(new Point(100, RowY(1)));
+			typeof(Control).GetMethod("OnDragDrop", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(List,
+				new object[] { new DragEventArgs(new DataObject("text"), 0, ptDrop.X, ptDrop.Y, DragDropEffects.All, DragDropEffects.Copy) });
+			Assert.Same(List.Nodes[1], objDropped);
+		}
+	}
+}
