@@ -53,6 +53,11 @@ namespace Zalvevik.WinControl
 		/// </summary>
 		protected byte BorderSize(enumBorderType enumBorder)
 		{
+			return BorderWidth(enumBorder);
+		}
+
+		internal static byte BorderWidth(enumBorderType enumBorder)
+		{
 			switch (enumBorder)
 			{
 				case enumBorderType.None:
