@@ -302,12 +302,12 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' The first ItemOver event after a flagged drop adds exactly one Component Toolbox item with
+    ''' The first ItemOver event over a list after a flagged drop adds exactly one Component Toolbox item with
     ''' image 10, using the list the pointer is over, then clears the flag so that later hovering
     ''' adds nothing.
     ''' </summary>
     Private Sub ZalvevikExplorerBarMCDO_ItemOver(ByVal sender As System.Object, ByVal e As Zalvevik.WinControl.ExplorerBar.ItemOverEventArgs) Handles ZalvevikExplorerBarMCDO.ItemOver
-        If Me.itemDropped Then
+        If Me.itemDropped AndAlso e.ListIndex > -1 Then
             If e.ItemIndex > -1 Then
                 ' When the pointer is over an item, the new item goes in at that index, so
                 ' dropping onto Decision (index 1) puts the new item before it.

@@ -603,7 +603,8 @@ namespace Zalvevik.WinControl.ExplorerBar
 
 		#region styles
 		/// <summary>
-		/// The preset looks; each sets the layout and every colour, font, border and fill.
+		/// The preset looks; each sets the layout, the list height and every colour, font, border
+		/// and fill.
 		/// </summary>
 		private void ApplyStyle(enumControlStyle enumStyle)
 		{
@@ -627,6 +628,7 @@ namespace Zalvevik.WinControl.ExplorerBar
 			m_bListOutline = true;
 			m_nListTextIndent = 0;
 			m_enumControlType = enumControlType.Explorer;
+			m_nListHeight = 25;
 			switch (enumStyle)
 			{
 				case enumControlStyle.Blue:
@@ -645,12 +647,14 @@ namespace Zalvevik.WinControl.ExplorerBar
 					m_clrItemBackColorOver = SystemColors.ControlLightLight;
 					m_clrItemBorderColor = SystemColors.ControlDark;
 					m_enumArrowAlign = ContentAlignment.MiddleLeft;
+					m_nListHeight = 22;
 					m_nListLeftNotch = m_nListRightNotch = m_nListMargin = 0;
 					m_bListOutline = false;
 					break;
 				case enumControlStyle.Navigation:
 					SetColors(Color.White, Color.Empty, Color.FromArgb(227, 239, 255), Color.FromArgb(173, 209, 255), Color.Black, Color.Empty, Color.White);
 					m_enumControlType = enumControlType.Outlook;
+					m_nListHeight = 28;
 					m_enumListFillType = enumFillType.VerticalCenterGradient;
 					m_clrListBackColorOver = Color.FromArgb(255, 254, 228);
 					m_clrListBackColorOverTo = Color.FromArgb(255, 215, 103);
@@ -668,6 +672,7 @@ namespace Zalvevik.WinControl.ExplorerBar
 				case enumControlStyle.Sidebar:
 					SetColors(SystemColors.AppWorkspace, Color.Empty, SystemColors.Control, Color.Empty, SystemColors.ControlText, Color.Empty, SystemColors.AppWorkspace);
 					m_enumControlType = enumControlType.Outlook;
+					m_nListHeight = 24;
 					m_fntListFont = m_fntListFontOver = m_fntItemFontOver = fntRegular;
 					m_clrItemForeColor = Color.White;
 					m_enumBorderType = enumBorderType.Lowered;

@@ -152,8 +152,8 @@ namespace Zalvevik.WinControl.ExplorerBar
 		public enumBorderType BorderType { get { return m_enumBorderType; } set { m_enumBorderType = value; RefreshBar(); } }
 
 		/// <summary>
-		/// Assigning a style sets the bar's colours, fonts, borders and layout to that preset; the
-		/// image lists and ListHeight stay as they are.
+		/// Assigning a style sets the bar's colours, fonts, borders, layout and list height to that
+		/// preset; the image lists stay as they are.
 		/// </summary>
 		public enumControlStyle ControlStyle { get { return m_enumControlStyle; } set { m_enumControlStyle = value; ApplyStyle(value); RefreshBar(); } }
 		public enumControlType ControlType { get { return m_enumControlType; } set { m_enumControlType = value; RefreshBar(); } }
