@@ -437,7 +437,7 @@ namespace Zalvevik.WinControl.ExplorerBar
 				Color clrText = ItemColorFor(objList, objItem, bOver);
 				if (bSelected && !m_clrItemForeColorSelect.IsEmpty)
 					clrText = m_clrItemForeColorSelect;
-				DrawText(g, objItem.Text, ItemFontFor(objList, bOver), clrText, bCells ? ContentAlignment.TopCenter : m_enumItemTextAlign, m_bWordWrap, rcText);
+				DrawText(g, objItem.Text, ItemFontFor(objList, bOver), clrText, bCells ? TopRow(m_enumItemTextAlign) : m_enumItemTextAlign, m_bWordWrap, rcText);
 			}
 		}
 
@@ -588,6 +588,15 @@ namespace Zalvevik.WinControl.ExplorerBar
 		private static Image ImageAt(ImageList objImages, int nIndex)
 		{
 			return objImages != null && nIndex >= 0 && nIndex < objImages.Images.Count ? objImages.Images[nIndex] : null;
+		}
+
+		/// <summary>
+		/// The same horizontal alignment in the top row: text under an image starts at its top.
+		/// </summary>
+		private static ContentAlignment TopRow(ContentAlignment enumAlign)
+		{
+			int nAlign = (int)enumAlign;
+			return (ContentAlignment)((nAlign | nAlign >> 4 | nAlign >> 8) & 0x7);
 		}
 
 		private static Rectangle AlignBox(Size sz, Rectangle rc, ContentAlignment enumAlign)
