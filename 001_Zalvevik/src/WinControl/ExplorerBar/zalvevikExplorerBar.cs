@@ -287,13 +287,6 @@ namespace Zalvevik.WinControl.ExplorerBar
 			RefreshBar();
 		}
 
-		protected override void OnControlRemoved(ControlEventArgs e)
-		{
-			base.OnControlRemoved(e);
-			m_arrLists.Remove(e.Control as zalvevikExplorerList);
-			RefreshBar();
-		}
-
 		protected override void OnLayout(LayoutEventArgs levent)
 		{
 			base.OnLayout(levent);
@@ -487,12 +480,6 @@ namespace Zalvevik.WinControl.ExplorerBar
 		internal void Append(zalvevikExplorerList objList)
 		{
 			List.Add(objList);
-		}
-
-		internal void Remove(zalvevikExplorerList objList)
-		{
-			if (objList != null && List.Contains(objList))
-				List.Remove(objList);
 		}
 	}
 }
