@@ -64,12 +64,11 @@ namespace Zalvevik
 	public enum enumPrintUnit { Inch, Cm, Mm }
 
 	/// <summary>
-	/// None until the list is first sorted; Acending and Forward name Ascend, Descending names
-	/// Descend.
+	/// Acending and Forward name Ascend, Descending names Descend.
 	/// </summary>
 	public enum enumSortDirection
 	{
-		None, Ascend, Descend, Acending = Ascend, Descending = Descend, Forward = Ascend
+		Ascend, Descend, Acending = Ascend, Descending = Descend, Forward = Ascend
 	}
 
 	/// <summary>

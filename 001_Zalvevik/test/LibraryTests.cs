@@ -27,7 +27,9 @@ namespace Zalvevik.Tests
 				ZalvevikListControl objList = objForm.List;
 				objList.Columns[2].Format.CheckAlign = enumAlignment.MiddleCenter;
 				objList.Columns[1].Format.ForeColor = Color.Red;
-				objList.Columns[0].Text = "Name é";
+				objList.Columns[0].Text = "Name é < & >";
+				objList.Nodes[0].Subject = "R&D <1>";
+				objList.Nodes[0].Nodes[1].Text = "Print < & >;25;0";
 				zalvevikCellFormat objFormat = new zalvevikCellFormat();
 				objFormat.Column = 1;
 				objFormat.TextAlign = enumAlignment.MiddleCenter;
@@ -43,7 +45,7 @@ namespace Zalvevik.Tests
 				zalvevikColumnItem objName = new zalvevikColumnItem(arrColumns[0].ChildNodes);
 				zalvevikColumnItem objSize = new zalvevikColumnItem(arrColumns[1].ChildNodes);
 				zalvevikColumnItem objDone = new zalvevikColumnItem(arrColumns[2].ChildNodes);
-				Assert.Equal("Name é", objName.Text);
+				Assert.Equal("Name é < & >", objName.Text);
 				Assert.Equal(220, objName.Width);
 				Assert.True(objName.Sortable);
 				Assert.Equal(enumDataType.Integer, objSize.DataType);
@@ -62,8 +64,9 @@ namespace Zalvevik.Tests
 				objNodes.LoadXml(objList.Nodes[0].XMLString);
 				zalvevikNodeItem objLibrary = new zalvevikNodeItem(objNodes.DocumentElement.ChildNodes);
 				Assert.Equal("Library;120;1", objLibrary.Text);
+				Assert.Equal("R&D <1>", objLibrary.Subject);
 				Assert.Equal(3, objLibrary.Nodes.Count);
-				Assert.Equal("Printing;25;0", objLibrary.Nodes[1].Text);
+				Assert.Equal("Print < & >;25;0", objLibrary.Nodes[1].Text);
 				Assert.Same(objLibrary, objLibrary.Nodes[1].Parent);
 				Assert.Equal(enumAlignment.MiddleCenter, objLibrary.GetCellFormat(1).TextAlign);
 				File.Delete(strColumns);
@@ -130,7 +133,6 @@ namespace Zalvevik.Tests
 				objList.Columns.Add(new zalvevikColumnItem("Due"));
 				objList.Columns[3].DataType = enumDataType.DateTime;
 				objList.Nodes.Clear();
-				objList.TopNodeItem = null;
 				foreach (string strText in new[] { "b;10;TRUE;2020-01-05", "A;9;0;2019-12-31", "c;10;F;2021-03-01", "a;100;T;2020-06-01" })
 					objList.Nodes.Add(new zalvevikNodeItem(strText));
 				objList.Nodes[0].Nodes.Add(new zalvevikNodeItem("z;2"));

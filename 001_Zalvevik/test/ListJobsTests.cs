@@ -118,6 +118,21 @@ namespace Zalvevik.Tests
 		}
 
 		[Fact]
+		public void ListClearedAndFilledAgainShowsItsNewNodesFromTheFirstRow()
+		{
+			zalvevikNodeItem objCurrent = null;
+			List.Change += delegate(object s, ChangeEventArgs e) { objCurrent = e.Item; };
+			List.Nodes.Clear();
+			List.Nodes.AddRange(new[] { new zalvevikNodeItem("New;1;0"), new zalvevikNodeItem("Next;2;0") });
+			UserInput.Click(List, 100, RowY(0));
+			Assert.Same(List.Nodes[0], objCurrent);
+
+			List.Nodes.RemoveAt(0); // the top row
+			UserInput.Click(List, 100, RowY(0));
+			Assert.Equal("Next", objCurrent[0]);
+		}
+
+		[Fact]
 		public void CheckBoxCellTogglesInItsColumn()
 		{
 			int nColumn = -1;

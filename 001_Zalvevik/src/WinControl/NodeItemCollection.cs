@@ -1,9 +1,10 @@
 /*
  * The child list of a node item, or the top-level list of a list control. Items added to a node's
  * collection get that node as their parent; items added to the control's collection get the
- * control, and the first of them becomes the control's top row. Each change is reported through
- * the item's NotifyChange, and each change, or change of an item's properties (such as Expand),
- * repaints the control. Sort orders the items by the cells of the
+ * control, and the first of them becomes the control's top row. Removed items lose their parent,
+ * and a removed top row gives way to the first node left. Each insert, removal or clear is
+ * reported through the item's NotifyChange, and each change, or change of an item's properties
+ * (such as Expand), repaints the control. Sort orders the items by the cells of the
  * given columns, compared by each column's data type, and raises Sorted with the direction.
  */
 using System;
@@ -118,6 +119,45 @@ namespace Zalvevik.WinControl
 			}
 			objItem.PropertyChanged += OnItemPropertyChanged;
 			objItem.NotifyChange(objItem, zalvevikNodeItem.ChangeType.Insert);
+			Repaint();
+		}
+
+		protected override void OnRemoveComplete(int nIndex, object value)
+		{
+			Release((zalvevikNodeItem)value, zalvevikNodeItem.ChangeType.Remove);
+			MoveTopOffRemoved();
+		}
+
+		protected override void OnClear()
+		{
+			foreach (zalvevikNodeItem objItem in InnerList)
+				Release(objItem, zalvevikNodeItem.ChangeType.Clear);
+		}
+
+		protected override void OnClearComplete()
+		{
+			MoveTopOffRemoved();
+		}
+
+		private void Release(zalvevikNodeItem objItem, zalvevikNodeItem.ChangeType enumChange)
+		{
+			objItem.PropertyChanged -= OnItemPropertyChanged;
+			objItem.NotifyChange(objItem, enumChange);
+			objItem.Parent = null;
+		}
+
+		/// <summary>
+		/// A top row that was removed, or lies under a removed item, gives way to the control's
+		/// first node, or to none; then the control repaints.
+		/// </summary>
+		private void MoveTopOffRemoved()
+		{
+			ZalvevikListControl objControl = OwnerControl;
+			zalvevikNodeItem objRoot = (objControl == null) ? null : objControl.TopNodeItem;
+			while (objRoot != null && objRoot.Parent != null)
+				objRoot = objRoot.Parent;
+			if (objRoot != null && objControl.Nodes.IndexOf(objRoot) < 0)
+				objControl.TopNodeItem = objControl.Nodes.Count > 0 ? objControl.Nodes[0] : null;
 			Repaint();
 		}
 

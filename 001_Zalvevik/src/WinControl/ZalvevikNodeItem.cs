@@ -15,6 +15,7 @@ using System.ComponentModel;
 using System.Drawing.Design;
 using System.Windows.Forms;
 using System.Xml;
+using System.Security;
 
 using Zalvevik.Design;
 using Zalvevik.Conversion;
@@ -1188,9 +1189,9 @@ namespace Zalvevik.WinControl
 				strReturn = strReturn + "<NODEITEM>\r\n";
 				if (BackColor != Color.Empty) {strReturn = strReturn + "<BackColor>" + zalvevikConvert.ColorToString(BackColor) + "</BackColor>\r\n";}
 				if (BackColorTo != Color.Empty) {strReturn = strReturn + "<BackColorTo>" + zalvevikConvert.ColorToString(BackColorTo) + "</BackColorTo>\r\n";}	
-				if (Body != null && Body.Length > 0) {strReturn = strReturn + "<Body>" + Body + "</Body>\r\n";}
+				if (Body != null && Body.Length > 0) {strReturn = strReturn + "<Body>" + SecurityElement.Escape(Body) + "</Body>\r\n";}
 				if (BodyVisible) {strReturn = strReturn + "<BodyVisible>" + BodyVisible.ToString() + "</BodyVisible>\r\n";}
-				if (Cargo.Length > 0) {strReturn = strReturn + "<Cargo>" + Cargo + "</Cargo>\r\n";}
+				if (Cargo.Length > 0) {strReturn = strReturn + "<Cargo>" + SecurityElement.Escape(Cargo) + "</Cargo>\r\n";}
 				if (Checked) {strReturn = strReturn + "<Checked>" + Checked.ToString() + "</Checked>\r\n";}
 				if (Data !=0) {strReturn = strReturn + "<Data>" + Data.ToString() + "</Data>\r\n";}
 				if (FillType != enumFillType.Default) {strReturn = strReturn + "<FillType>" + FillType.ToString() +  "</FillType>\r\n";}
@@ -1207,10 +1208,10 @@ namespace Zalvevik.WinControl
 				if (PageBreak) {strReturn = strReturn + "<PageBreak>" + PageBreak.ToString() + "</PageBreak>\r\n";}
 				if (ReadOnly) {strReturn = strReturn + "<ReadOnly>" + ReadOnly.ToString() + "</ReadOnly>\r\n";}
 				if (SelectedImageIndex != -1) {strReturn = strReturn + "<SelectedImageIndex>" + SelectedImageIndex.ToString() + "</SelectedImageIndex>\r\n";}
-				if (Subject.Length > 0) {strReturn = strReturn + "<Subject>" + Subject + "</Subject>\r\n";}
-				// Only Text has & replaced with &amp;; the other string values are written as they
-				// are. The reader's InnerText turns &amp; back into &.
-				if (Text.Length > 0) {strReturn = strReturn + "<Text>" + Text.Replace("&","&amp;") + "</Text>\r\n";}
+				if (Subject.Length > 0) {strReturn = strReturn + "<Subject>" + SecurityElement.Escape(Subject) + "</Subject>\r\n";}
+				// The string values are written with <, >, & and quotes escaped; the reader's
+				// InnerText turns them back.
+				if (Text.Length > 0) {strReturn = strReturn + "<Text>" + SecurityElement.Escape(Text) + "</Text>\r\n";}
 
 				for (nIndex = 0; nIndex < CellFormat.Count; nIndex++)
 					strReturn = strReturn + CellFormat[nIndex].XMLString;

@@ -1,6 +1,7 @@
 using System;
 using System.Drawing;
 using System.ComponentModel;
+using System.Security;
 
 using Zalvevik.Conversion;
 
@@ -469,7 +470,7 @@ namespace Zalvevik.WinControl
 					strRet += "<Sortable>" + Sortable.ToString() + "</Sortable>\r\n";
 
 				if (Text.Length > 0)
-					strRet += "<Text>" + Text.Replace("&","&amp;") + "</Text>\r\n";
+					strRet += "<Text>" + SecurityElement.Escape(Text) + "</Text>\r\n";
 
 				if (TextAlign != enumAlignment.Default)
 					strRet += "<TextAlign>" + TextAlign.ToString() + "</TextAlign>\r\n";
