@@ -15,9 +15,29 @@ namespace Zalvevik.WinControl.ExplorerBar
 		private int m_nListIndex = -1;
 		private int m_nItemIndex = -1;
 
-		public int ListIndex { get { return m_nListIndex; } set { m_nListIndex = value; } }
+		public int ListIndex
+		{
+			get
+			{
+				return m_nListIndex;
+			}
+			set
+			{
+				m_nListIndex = value;
+			}
+		}
 
-		public int ItemIndex { get { return m_nItemIndex; } set { m_nItemIndex = value; } }
+		public int ItemIndex
+		{
+			get
+			{
+				return m_nItemIndex;
+			}
+			set
+			{
+				m_nItemIndex = value;
+			}
+		}
 	}
 
 	public class DragOutEventArgs : EventArgs
@@ -25,9 +45,29 @@ namespace Zalvevik.WinControl.ExplorerBar
 		private int m_nListIndex = -1;
 		private int m_nItemIndex = -1;
 
-		public int ListIndex { get { return m_nListIndex; } set { m_nListIndex = value; } }
+		public int ListIndex
+		{
+			get
+			{
+				return m_nListIndex;
+			}
+			set
+			{
+				m_nListIndex = value;
+			}
+		}
 
-		public int ItemIndex { get { return m_nItemIndex; } set { m_nItemIndex = value; } }
+		public int ItemIndex
+		{
+			get
+			{
+				return m_nItemIndex;
+			}
+			set
+			{
+				m_nItemIndex = value;
+			}
+		}
 	}
 
 	public delegate void FirstDrawEventHandler(object sender, FirstDrawEventArgs e);

@@ -15,29 +15,51 @@ namespace Zalvevik.WinControl.ExplorerBar
 {
 	public partial class zalvevikExplorerBar
 	{
-		private const int SplitterHeight = 8;
-		private const int BodyPadding = 4;
-		private const int ArrowSize = 16;
+		#region Constants
+		private const int SPLITTER_HEIGHT = 8;
+		private const int BODY_PADDING = 4;
+		private const int ARROW_SIZE = 16;
+		#endregion
 
 		private enum HitPart { None, Header, Body, Item, NavUp, NavDown }
 
+		#region Member Variables
 		private bool m_bArranging = false;
 		private Rectangle m_rcContent = Rectangle.Empty;
 		private Rectangle m_rcSplitter = Rectangle.Empty;
 		private Rectangle m_rcStrip = Rectangle.Empty;
 		private Rectangle m_rcNavUp = Rectangle.Empty;
 		private Rectangle m_rcNavDown = Rectangle.Empty;
+		#endregion
 
-		private bool IsOutlook { get { return m_enumControlType == enumControlType.Outlook; } }
+		private bool IsOutlook
+		{
+			get
+			{
+				return m_enumControlType == enumControlType.Outlook;
+			}
+		}
 
 		/// <summary>
 		/// How far the Explorer and MultiColumn layouts are scrolled down.
 		/// </summary>
-		private int ScrollY { get { return m_objScrollBar.Visible ? m_objScrollBar.Value : 0; } }
+		private int ScrollY
+		{
+			get
+			{
+				return m_objScrollBar.Visible ? m_objScrollBar.Value : 0;
+			}
+		}
 
-		private bool IsSidebar { get { return IsOutlook && m_enumControlStyle == enumControlStyle.Sidebar; } }
+		private bool IsSidebar
+		{
+			get
+			{
+				return IsOutlook && m_enumControlStyle == enumControlStyle.Sidebar;
+			}
+		}
 
-		#region layout
+		#region Methods - Layout
 		private void ArrangeLists()
 		{
 			if (m_bArranging)
@@ -143,8 +165,8 @@ namespace Zalvevik.WinControl.ExplorerBar
 				yBottom -= nLarge * m_nListHeight;
 				for (int i = 0; i < nLarge; i++)
 					m_arrLists[i].HeaderRect = new Rectangle(rcInner.X, yBottom + i * m_nListHeight, rcInner.Width, m_nListHeight);
-				yBottom -= SplitterHeight;
-				m_rcSplitter = new Rectangle(rcInner.X, yBottom, rcInner.Width, SplitterHeight);
+				yBottom -= SPLITTER_HEIGHT;
+				m_rcSplitter = new Rectangle(rcInner.X, yBottom, rcInner.Width, SPLITTER_HEIGHT);
 			}
 			m_rcContent = new Rectangle(rcInner.X, yTop, rcInner.Width, Math.Max(0, yBottom - yTop));
 			m_rcNavUp = m_rcNavDown = Rectangle.Empty;
@@ -182,14 +204,14 @@ namespace Zalvevik.WinControl.ExplorerBar
 			int nCount = objList.Items.Count;
 			Size szImage = m_objItemImages != null ? m_objItemImages.ImageSize : Size.Empty;
 			int nTextHeight = ItemFontFor(objList, false).Height;
-			int nColumns = 1, nCellWidth = Math.Max(0, rcBody.Width - 2 * BodyPadding);
+			int nColumns = 1, nCellWidth = Math.Max(0, rcBody.Width - 2 * BODY_PADDING);
 			if (bCells && m_bMultiColumns && m_enumControlType == enumControlType.MultiColumn)
 			{
 				nColumns = Math.Max(1, nCellWidth / Math.Max(szImage.Width + 16, 64));
 				nCellWidth /= nColumns;
 			}
 			objList.ItemRects = new Rectangle[nCount];
-			int y = rcBody.Y + BodyPadding;
+			int y = rcBody.Y + BODY_PADDING;
 			for (int i = 0; i < nCount; i++)
 			{
 				int nHeight;
@@ -203,11 +225,11 @@ namespace Zalvevik.WinControl.ExplorerBar
 						nHeight = Math.Max(nHeight, imgBack.Height);
 				}
 				int nColumn = i % nColumns;
-				objList.ItemRects[i] = new Rectangle(rcBody.X + BodyPadding + nColumn * nCellWidth, y, nCellWidth, nHeight);
+				objList.ItemRects[i] = new Rectangle(rcBody.X + BODY_PADDING + nColumn * nCellWidth, y, nCellWidth, nHeight);
 				if (nColumn == nColumns - 1 || i == nCount - 1)
 					y += nHeight;
 			}
-			return y + BodyPadding - rcBody.Y;
+			return y + BODY_PADDING - rcBody.Y;
 		}
 
 		/// <summary>
@@ -233,7 +255,7 @@ namespace Zalvevik.WinControl.ExplorerBar
 		}
 		#endregion
 
-		#region hit test
+		#region Methods - Hit Test
 		/// <summary>
 		/// The list and item under a point of the client area (-1 where none) and the part hit.
 		/// </summary>
@@ -275,7 +297,7 @@ namespace Zalvevik.WinControl.ExplorerBar
 		}
 		#endregion
 
-		#region painting
+		#region Methods - Painting
 		protected override void OnPaintBackground(PaintEventArgs e)
 		{
 			if (m_clrBackColorTo.IsEmpty)
@@ -323,7 +345,7 @@ namespace Zalvevik.WinControl.ExplorerBar
 
 			// image, arrow and title
 			Image imgList = objList.Image != null && m_enumControlType == enumControlType.Explorer ? objList.Image : ImageAt(m_objListImages, objList.ImageIndex);
-			Rectangle rcArrow = AlignBox(new Size(ArrowSize, ArrowSize), rcHeader, m_enumArrowAlign);
+			Rectangle rcArrow = AlignBox(new Size(ARROW_SIZE, ARROW_SIZE), rcHeader, m_enumArrowAlign);
 			bool bArrowLeft = rcArrow.X < rcHeader.X + rcHeader.Width / 2;
 			int xText = (bArrowLeft ? rcArrow.Right : rcHeader.X) + 6;
 			if (imgList != null)
@@ -502,7 +524,7 @@ namespace Zalvevik.WinControl.ExplorerBar
 			zalvevikExplorerList objList = m_arrLists[nList];
 			Rectangle rc = objList.HeaderRect;
 			bool bSelected = nList == SelectedList, bOver = m_nOverList == nList && !m_rcContent.Contains(rc);
-			Color clrFrom = m_clrListBackColor, clrTo = m_clrListBackColorTo, clrText = m_clrListForeColor;
+			Color clrFrom = m_clrListBackColor, clrTo = m_clrListBackColorTo;
 			if (bOver && !m_clrListBackColorOver.IsEmpty)
 			{
 				clrFrom = m_clrListBackColorOver;
@@ -513,10 +535,7 @@ namespace Zalvevik.WinControl.ExplorerBar
 				clrFrom = m_clrListBackColorSelect;
 				clrTo = m_clrListBackColorSelectTo;
 			}
-			if (bSelected && !m_clrListForeColorSelect.IsEmpty)
-				clrText = m_clrListForeColorSelect;
-			else if (bOver && !m_clrListForeColorOver.IsEmpty)
-				clrText = m_clrListForeColorOver;
+			Color clrText = Pick(bSelected, m_clrListForeColorSelect, Pick(bOver, m_clrListForeColorOver, m_clrListForeColor));
 			if (!bSmall || bOver || bSelected)
 				ZalvevikControlPaint.PaintBorderArea(g, rc, clrFrom, clrTo, m_enumListFillType, m_clrListBorderColor, m_enumListBorderType);
 			if (bSmall)
@@ -610,7 +629,7 @@ namespace Zalvevik.WinControl.ExplorerBar
 		}
 		#endregion
 
-		#region styles
+		#region Methods - Styles
 		/// <summary>
 		/// The preset looks; each sets the layout, the list height and every colour, font, border
 		/// and fill.

@@ -5,6 +5,7 @@
  * body. Every change is passed to the bar, which lays out and repaints.
  */
 using System.Collections;
+using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
 
@@ -43,59 +44,247 @@ namespace Zalvevik.WinControl.ExplorerBar
 			Visible = false;
 		}
 
-		public string Title { get { return m_strTitle; } set { m_strTitle = value; Changed(); } }
+		public string Title
+		{
+			get
+			{
+				return m_strTitle;
+			}
+			set
+			{
+				m_strTitle = value;
+				Changed();
+			}
+		}
 
 		/// <summary>
 		/// Index into the bar's ListImages for the header; -1 for none.
 		/// </summary>
-		public int ImageIndex { get { return m_nImageIndex; } set { m_nImageIndex = value; Changed(); } }
+		public int ImageIndex
+		{
+			get
+			{
+				return m_nImageIndex;
+			}
+			set
+			{
+				m_nImageIndex = value;
+				Changed();
+			}
+		}
 
 		/// <summary>
 		/// Index into the bar's ListSmallImages, for the Outlook layout's small buttons.
 		/// </summary>
-		public int ImageSmallIndex { get { return m_nImageSmallIndex; } set { m_nImageSmallIndex = value; Changed(); } }
+		public int ImageSmallIndex
+		{
+			get
+			{
+				return m_nImageSmallIndex;
+			}
+			set
+			{
+				m_nImageSmallIndex = value;
+				Changed();
+			}
+		}
 
 		/// <summary>
 		/// Header image drawn instead of ListImages, in the Explorer layout.
 		/// </summary>
-		public Image Image { get { return m_imgImage; } set { m_imgImage = value; Changed(); } }
+		public Image Image
+		{
+			get
+			{
+				return m_imgImage;
+			}
+			set
+			{
+				m_imgImage = value;
+				Changed();
+			}
+		}
 
-		public enumState State { get { return m_enumState; } set { m_enumState = value; Changed(); } }
+		public enumState State
+		{
+			get
+			{
+				return m_enumState;
+			}
+			set
+			{
+				m_enumState = value;
+				Changed();
+			}
+		}
 
 		/// <summary>
 		/// True: the body shows this list's child controls, PanelHeight high, instead of items.
 		/// </summary>
-		public bool Panel { get { return m_bPanel; } set { m_bPanel = value; Changed(); } }
+		public bool Panel
+		{
+			get
+			{
+				return m_bPanel;
+			}
+			set
+			{
+				m_bPanel = value;
+				Changed();
+			}
+		}
 
-		public int PanelHeight { get { return m_nPanelHeight; } set { m_nPanelHeight = value; Changed(); } }
+		public int PanelHeight
+		{
+			get
+			{
+				return m_nPanelHeight;
+			}
+			set
+			{
+				m_nPanelHeight = value;
+				Changed();
+			}
+		}
 
-		public Color BackColorTo { get { return m_clrBackColorTo; } set { m_clrBackColorTo = value; Changed(); } }
+		public Color BackColorTo
+		{
+			get
+			{
+				return m_clrBackColorTo;
+			}
+			set
+			{
+				m_clrBackColorTo = value;
+				Changed();
+			}
+		}
 
-		public Color ForeColorOver { get { return m_clrForeColorOver; } set { m_clrForeColorOver = value; Changed(); } }
+		public Color ForeColorOver
+		{
+			get
+			{
+				return m_clrForeColorOver;
+			}
+			set
+			{
+				m_clrForeColorOver = value;
+				Changed();
+			}
+		}
 
-		public Font FontOver { get { return m_fntFontOver; } set { m_fntFontOver = value; Changed(); } }
+		public Font FontOver
+		{
+			get
+			{
+				return m_fntFontOver;
+			}
+			set
+			{
+				m_fntFontOver = value;
+				Changed();
+			}
+		}
 
-		public enumFillType FillType { get { return m_enumFillType; } set { m_enumFillType = value; Changed(); } }
+		public enumFillType FillType
+		{
+			get
+			{
+				return m_enumFillType;
+			}
+			set
+			{
+				m_enumFillType = value;
+				Changed();
+			}
+		}
 
-		public ExplorerItemCollection Items { get { return m_arrItems; } }
+		[DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
+		public ExplorerItemCollection Items
+		{
+			get
+			{
+				return m_arrItems;
+			}
+		}
 
 		/// <summary>
 		/// The inherited colours and font read back the parent's when reset with Color.Empty or
 		/// null, so whether the list sets its own is kept here.
 		/// </summary>
-		public override Color BackColor { get { return base.BackColor; } set { base.BackColor = value; m_bBackColorSet = !value.IsEmpty; Changed(); } }
+		public override Color BackColor
+		{
+			get
+			{
+				return base.BackColor;
+			}
+			set
+			{
+				base.BackColor = value;
+				m_bBackColorSet = !value.IsEmpty;
+				Changed();
+			}
+		}
 
-		public override Color ForeColor { get { return base.ForeColor; } set { base.ForeColor = value; m_bForeColorSet = !value.IsEmpty; Changed(); } }
+		public override Color ForeColor
+		{
+			get
+			{
+				return base.ForeColor;
+			}
+			set
+			{
+				base.ForeColor = value;
+				m_bForeColorSet = !value.IsEmpty;
+				Changed();
+			}
+		}
 
-		public override Font Font { get { return base.Font; } set { base.Font = value; m_bFontSet = value != null; Changed(); } }
+		public override Font Font
+		{
+			get
+			{
+				return base.Font;
+			}
+			set
+			{
+				base.Font = value;
+				m_bFontSet = value != null;
+				Changed();
+			}
+		}
 
-		internal bool HasBackColor { get { return m_bBackColorSet; } }
+		internal bool HasBackColor
+		{
+			get
+			{
+				return m_bBackColorSet;
+			}
+		}
 
-		internal bool HasForeColor { get { return m_bForeColorSet; } }
+		internal bool HasForeColor
+		{
+			get
+			{
+				return m_bForeColorSet;
+			}
+		}
 
-		internal bool HasFont { get { return m_bFontSet; } }
+		internal bool HasFont
+		{
+			get
+			{
+				return m_bFontSet;
+			}
+		}
 
-		internal bool Expanded { get { return m_enumState == enumState.Expanded; } }
+		internal bool Expanded
+		{
+			get
+			{
+				return m_enumState == enumState.Expanded;
+			}
+		}
 
 		/// <summary>
 		/// Tells the bar holding the list to lay out and repaint.
