@@ -228,6 +228,16 @@ namespace Zalvevik.Tests
 				Assert.Equal(Color.Orange.ToArgb(), objPicture.GetPixel(100, 32).ToArgb()); // header: 1 + 4 to 35
 				Assert.Equal(Color.Yellow.ToArgb(), objPicture.GetPixel(150, 38).ToArgb());
 			}
+
+			// A notched header is filled through its region, edge fills too: orange to red.
+			m_objBar.ListFillType = Zalvevik.enumFillType.HorizontalEdge;
+			m_objBar.ListBackColorTo = Color.Red;
+			m_objBar.ListLeftNotch = 3;
+			using (Bitmap objPicture = Picture())
+			{
+				Color clrHeader = objPicture.GetPixel(100, 20);
+				Assert.True(clrHeader.R == 255 && clrHeader.G < 165 && clrHeader.B == 0, clrHeader.ToString());
+			}
 		}
 	}
 }

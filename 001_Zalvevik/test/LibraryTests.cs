@@ -5,7 +5,9 @@ using System.Drawing.Printing;
 using System.IO;
 using System.Xml;
 using Xunit;
+using Zalvevik.Conversion;
 using Zalvevik.Example;
+using Zalvevik.Printing;
 using Zalvevik.WinControl;
 
 namespace Zalvevik.Tests
@@ -96,6 +98,12 @@ namespace Zalvevik.Tests
 			using (Graphics g = Graphics.FromImage(objPage))
 			{
 				g.Clear(Color.White);
+				// Margins follow the print unit; the band offsets are logical units and stay.
+				objForm.Document.PrintTitleOffset = 20;
+				zalvevikPrintDocument.ChangePrintUnit(objForm.Document, enumPrintUnit.Inch, enumPrintUnit.Mm);
+				objForm.Document.PrintUnit = enumPrintUnit.Mm;
+				Assert.Equal(25.4, objForm.Document.PrintMarginTop, 6);
+				Assert.Equal(20, objForm.Document.PrintTitleOffset);
 				Rectangle rcPage = new Rectangle(0, 0, 850, 1100);
 				PrintPageEventArgs e = new PrintPageEventArgs(g, rcPage, rcPage, new PageSettings());
 				objForm.PrintPage(objForm.Document, e);
@@ -115,6 +123,13 @@ namespace Zalvevik.Tests
 				Assert.Equal(rcData.Top, rcInk.Top);
 				Assert.True(rcInk.Height > objForm.List.TitleHeight + objForm.List.HeaderHeight + 3 * 15);
 			}
+		}
+
+		[Fact]
+		public void TimeSpanTextReadsHoursMinutesAndSecondsOrMinutesAlone()
+		{
+			Assert.Equal(new TimeSpan(1, 30, 15), zalvevikConvert.StringToTimeSpan("1:30:15"));
+			Assert.Equal(TimeSpan.FromMinutes(30), zalvevikConvert.StringToTimeSpan(":30"));
 		}
 
 		[Fact]

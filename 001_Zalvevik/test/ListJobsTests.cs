@@ -63,6 +63,19 @@ namespace Zalvevik.Tests
 
 			UserInput.Key("Return");
 			Assert.False(objLibrary.IsExpanded);
+			Assert.Same(List.Nodes[1], objLibrary.Nodes[1].NextVisibleNode()); // hidden Printing: Demo follows
+
+			// Collapsing Conversion, Library's last child, leaves the current node in Demo's branch.
+			zalvevikNodeItem objCurrent = null;
+			List.Change += delegate(object s, ChangeEventArgs e) { objCurrent = e.Item; };
+			objLibrary.Nodes[2].Nodes.Add(new zalvevikNodeItem("Formats;5;0"));
+			objLibrary.Expand();
+			objLibrary.Nodes[2].Expand();
+			List.Nodes[1].Expand();
+			UserInput.Click(List, 100, RowY(7)); // Installer, under Formats and Demo
+			UserInput.Click(List, 24, RowY(3)); // Conversion's box
+			Assert.False(objLibrary.Nodes[2].IsExpanded);
+			Assert.Same(List.Nodes[1].Nodes[1], objCurrent);
 		}
 
 		[Fact]
@@ -78,6 +91,8 @@ namespace Zalvevik.Tests
 			UserInput.Click(List, 250, HeaderY);
 			Assert.Equal("Library Demo Tests", Order());
 			Assert.Equal(2, nAfter);
+			UserInput.Xdo("click 3"); // another button on the same header does not sort
+			Assert.Equal("Library Demo Tests", Order());
 
 			bCancel = true;
 			UserInput.Click(List, 250, HeaderY);
@@ -115,6 +130,16 @@ namespace Zalvevik.Tests
 			Assert.Same(arrRows[5], objCurrent);
 			UserInput.Key("ctrl+Home");
 			Assert.Same(arrRows[0], objCurrent);
+
+			UserInput.Key("shift+Down");
+			UserInput.Key("shift+Up");
+			UserInput.Key("shift+Up"); // back at the first row, the anchor stays selected
+			Assert.True(arrRows[0].Selected && !arrRows[1].Selected);
+
+			List.LockLineHeight = false;
+			arrRows[4].LockHeight = true;
+			UserInput.Click(List, 100, ItemsTop + 5 * m_nRowHeight - 1); // on Demo's locked bottom edge
+			Assert.Same(arrRows[4], objCurrent);
 		}
 
 		[Fact]
@@ -130,6 +155,56 @@ namespace Zalvevik.Tests
 			List.Nodes.RemoveAt(0); // the top row
 			UserInput.Click(List, 100, RowY(0));
 			Assert.Equal("Next", objCurrent[0]);
+		}
+
+		[Fact]
+		public void EnsureVisibleScrollsUpToTheNodeAboveTheTopRowAndTakesAnEmptyList()
+		{
+			zalvevikNodeItem objLibrary = List.Nodes[0];
+			objLibrary.Expand();
+			List.TopNodeItem = objLibrary.Nodes[1];
+			List.EnsureVisible(objLibrary.Nodes[0]); // Painting, just above the top row
+			Assert.Same(objLibrary.Nodes[0], List.TopNodeItem);
+
+			List.Nodes.Clear();
+			List.EnsureVisible(null);
+		}
+
+		private Bitmap Picture()
+		{
+			Bitmap objPicture = new Bitmap(List.Width, List.Height);
+			List.DrawToBitmap(objPicture, new Rectangle(Point.Empty, List.Size));
+			return objPicture;
+		}
+
+		private int FirstInkX(int x1, int x2, int y)
+		{
+			using (Bitmap objPicture = Picture())
+				for (int x = x1; x < x2; x++)
+					if (objPicture.GetPixel(x, y).GetBrightness() < 0.5)
+						return x;
+			return -1;
+		}
+
+		[Fact]
+		public void CellFormatOffsetMovesTheCellTextAndHeadersLineUpInEitherScrollMode()
+		{
+			int nPlain = FirstInkX(222, 310, RowY(2));
+			zalvevikCellFormat objFormat = new zalvevikCellFormat();
+			objFormat.Column = 1;
+			objFormat.ImageAlign = enumAlignment.MiddleLeft;
+			objFormat.AlignmentOffset = new Point(30, 0);
+			List.Nodes[2].CellFormat.Add(objFormat);
+			Assert.Equal(nPlain + 30, FirstInkX(222, 340, RowY(2)));
+
+			List.HeaderBorder = enumBorderType.Regular;
+			List.SetBorder(enumBorderType.Regular, Color.Black);
+			Bitmap objColumnSteps = Picture();
+			List.HorzScrollType = enumHorzScrollType.Columns;
+			using (Bitmap objPixels = Picture())
+				for (int x = 0; x < List.Width; x++)
+					Assert.Equal(objPixels.GetPixel(x, HeaderY).ToArgb(), objColumnSteps.GetPixel(x, HeaderY).ToArgb());
+			objColumnSteps.Dispose();
 		}
 
 		[Fact]

@@ -219,7 +219,7 @@ namespace Zalvevik.Conversion {
 			fntReturn = new Font(strName, 8.25F);
 			// The literal "null" written by FontToString gives back a null font; a null argument
 			// reaches strValue.Length and throws.
-			if (strValue == "null") {fntReturn = null;}
+			if (strValue == "null") {fntReturn.Dispose(); fntReturn = null;}
 			else {
 				// Each pass removes one colon-delimited field; at most six fields are read and
 				// anything after the sixth is ignored.
@@ -278,9 +278,10 @@ namespace Zalvevik.Conversion {
 							blnVertical = Convert.ToBoolean(strTmp);
 						}
 					}
-					// A Font is rebuilt on every pass from the fields read so far, so the object
-					// returned is the one built after the last field; for "Arial:12" the second
-					// pass yields Arial, size 12, regular.
+					// A Font is rebuilt on every pass from the fields read so far, and the one
+					// before it is disposed, so the object returned is the one built after the
+					// last field; for "Arial:12" the second pass yields Arial, size 12, regular.
+					fntReturn.Dispose();
 					fntReturn = new Font(strName, fltSize, fntStyle, 
 						gphUnit, btCharset, blnVertical); 
 				}
@@ -435,8 +436,9 @@ namespace Zalvevik.Conversion {
 		int nValue, nColon;
 		int seconds = 0, minutes = 0, hours = 0;
 		string strTmp;
+			// A leading colon marks a minutes-only value: ":30" is 30 minutes.
 			if (strValue.IndexOf(":", 0) == 0) {
-				minutes =  Convert.ToInt16(strValue);
+				minutes =  Convert.ToInt16(strValue.Substring(1));
 			} else {
 				// Fields are hours, minutes and seconds separated by colons; "1:30:15" gives 1 h
 				// 30 min 15 s, "2" gives 2 hours, and trailing fields that are missing stay 0.
@@ -731,7 +733,7 @@ System.Drawing.Drawing2D.HatchStyle.OutlinedDiamond;
 				else if (dblColor == 0x80000002) {clrColor =  
 					SystemColors.ActiveCaption;}
 				else if (dblColor == 0x80000003) {clrColor =  
-					SystemColors.ActiveCaptionText;}
+					SystemColors.InactiveCaption;}
 				else if (dblColor == 0x80000004) {clrColor =  SystemColors.Menu;}
 				else if (dblColor == 0x80000005) {clrColor =  SystemColors.Window;}
 				else if (dblColor == 0x80000006) {clrColor =  
@@ -757,7 +759,7 @@ System.Drawing.Drawing2D.HatchStyle.OutlinedDiamond;
 				else if (dblColor == 0x80000010) {clrColor =  
 					SystemColors.ControlDark;}
 				else if (dblColor == 0x80000011) {clrColor =  
-					SystemColors.InactiveCaptionText;}
+					SystemColors.GrayText;}
 				else if (dblColor == 0x80000012) {clrColor =  
 					SystemColors.ControlText;}
 				else if (dblColor == 0x80000013) {clrColor =  

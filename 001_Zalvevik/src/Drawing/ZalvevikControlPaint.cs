@@ -358,6 +358,7 @@ namespace Zalvevik.Drawing
                             // First pass: a plain From-to-To gradient across the full width.
                             brush = new LinearGradientBrush(pt1, pt2, clrColorFrom, clrColorTo);
                             graPaint.FillRectangle(brush, rcPaint);
+                            brush.Dispose();
                             // The second pass starts a third of the way across. For Width 90, i is
                             // 31. Widths of 4 or less skip it and keep the plain gradient.
                             i = rcBack.Width / 3 + 1;
@@ -373,11 +374,13 @@ namespace Zalvevik.Drawing
                                 brush = new LinearGradientBrush(pt1, pt2, clrColorTo, clrFillTo);
                                 graPaint.FillRectangle(brush, new Rectangle(i, 0,
                                     rcPaint.Width - i, rcPaint.Height));
+                                brush.Dispose();
                             }
                             // DrawImageUnscaled places the bitmap at rcBack's location at its own
                             // pixel size, without stretching it to rcBack.
                             graphics.DrawImageUnscaled(graBack, 
                                 rcBack.X, rcBack.Y);
+                            graPaint.Dispose();
                             graBack.Dispose();
                             brush = null;
                             break;
@@ -396,6 +399,7 @@ namespace Zalvevik.Drawing
                             pt2 = new Point(0, rcBack.Height);
                             brush = new LinearGradientBrush(pt1, pt2, clrColorFrom, clrColorTo);
                             graPaint.FillRectangle(brush, rcPaint);
+                            brush.Dispose();
                             // The step row is Height / 3 + 2, so Height 30 gives row 12. Heights
                             // of 4 or less keep the plain first pass.
                             i = rcBack.Height / 3 + 2;
@@ -410,9 +414,11 @@ namespace Zalvevik.Drawing
                                 brush = new LinearGradientBrush(pt1, pt2, clrColorTo, clrFillTo);
                                 graPaint.FillRectangle(brush, new Rectangle(0, i,
                                     rcPaint.Width, rcPaint.Height - i));
+                                brush.Dispose();
                             }
                             graphics.DrawImageUnscaled(graBack, 
                                 rcBack.X, rcBack.Y);
+                            graPaint.Dispose();
                             graBack.Dispose();
                             brush = null;
                             break;
@@ -493,6 +499,7 @@ namespace Zalvevik.Drawing
                                     // The flat middle must be painted before the bands, so that
                                     // the bands overwrite its ends.
                                     graphics.FillRectangle(brush, rcBack);
+                                    brush.Dispose();
                                     pt1 = new Point(rc1.Left - 1, rc1.Top);
                                     pt2 = new Point(rc1.Right, rc1.Top);
                                     using (brush = new LinearGradientBrush(pt1, pt2, clrColorFrom, clrColorMiddle))
@@ -899,7 +906,8 @@ namespace Zalvevik.Drawing
                     // The corners are trimmed to the current clip first, so the later union adds
                     // back only pixels that were already in the clip, and the clip after the call
                     // equals the one before.
-                    rgExclude.Intersect(graphics.Clip);
+                    using (Region rgClip = graphics.Clip)
+                        rgExclude.Intersect(rgClip);
                     graphics.ExcludeClip(rgExclude);
                     // The background is drawn one pixel inside rcRect on every side.
                     rcTemp.Inflate(-1, -1);
@@ -1172,6 +1180,15 @@ namespace Zalvevik.Drawing
                         }
                         graphics.Restore(gs);
                         brush = null;
+                        break;
+                    // The edge fills are painted by DrawBackground over rcRegion, clipped to
+                    // rgArea.
+                    case enumFillType.HorizontalEdge:
+                    case enumFillType.VerticalEdge:
+                        gs = graphics.Save();
+                        graphics.SetClip(rgArea, CombineMode.Replace);
+                        DrawBackground(graphics, rcRegion, clrColorFrom, clrColorTo, nFillType);
+                        graphics.Restore(gs);
                         break;
                 }
             }
@@ -1482,26 +1499,29 @@ namespace Zalvevik.Drawing
 
         #region DrawText()
         /// <summary>
-        /// Shortcut that centres the text both ways, using StringFormat.GenericDefault.
+        /// Shortcut that centres the text both ways, using a copy of StringFormat.GenericDefault,
+        /// so the shared default keeps its alignment.
         /// </summary>
         public static void DrawText(Graphics graphics, string strText,
             Font fntFont, Color clrForeColor, Rectangle rcText)
         {
             ContentAlignment align = ContentAlignment.MiddleCenter;
-            StringFormat format = StringFormat.GenericDefault;
+            StringFormat format = new StringFormat(StringFormat.GenericDefault);
   
             DrawText(graphics, strText, fntFont, clrForeColor, rcText, align, format);
+            format.Dispose();
         }
 
         /// <summary>
-        /// Shortcut with a chosen alignment, using StringFormat.GenericDefault.
+        /// Shortcut with a chosen alignment, using a copy of StringFormat.GenericDefault.
         /// </summary>
         public static void DrawText(Graphics graphics, string strText, 
             Font fntFont, Color clrForeColor, Rectangle rcText, 
             ContentAlignment enumTextAlign)
         {
-            StringFormat format = StringFormat.GenericDefault;
+            StringFormat format = new StringFormat(StringFormat.GenericDefault);
             DrawText(graphics, strText, fntFont, clrForeColor, rcText, enumTextAlign, format);
+            format.Dispose();
         }
 
         /// <summary>

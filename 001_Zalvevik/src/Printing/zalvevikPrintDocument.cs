@@ -331,10 +331,11 @@ namespace Zalvevik.Printing
         }
 
         /// <summary>
-        /// Rescales every margin and offset of printDoc from oldUnit to newUnit by way of inches,
-        /// and leaves PrintUnit itself unchanged. For 1.0 Inch to Cm, 1.0 times 2.54 gives 2.54.
-        /// For 25.4 Mm to Cm, 25.4 / 25.4 gives 1.0 inch, which times 2.54 gives 2.54. A target of
-        /// Inch keeps the factor at 1.0.
+        /// Rescales every margin of printDoc from oldUnit to newUnit by way of inches, and leaves
+        /// PrintUnit itself unchanged. The title, subtitle and footer offsets are logical units
+        /// and stay as they are. For 1.0 Inch to Cm, 1.0 times 2.54 gives 2.54. For 25.4 Mm to
+        /// Cm, 25.4 / 25.4 gives 1.0 inch, which times 2.54 gives 2.54. A target of Inch keeps the
+        /// factor at 1.0.
         /// </summary>
         public static void ChangePrintUnit(zalvevikPrintDocument printDoc, enumPrintUnit oldUnit, enumPrintUnit newUnit)
         {
@@ -351,9 +352,6 @@ namespace Zalvevik.Printing
                     dDivise = MM_TO_INCH; // Mm
                 }
                 printDoc.PrintMarginBottom = zalvevikPrintDocument.ConvertToInch(printDoc.PrintMarginBottom, oldUnit) * dDivise;
-                printDoc.PrintFooterOffset = zalvevikPrintDocument.ConvertToInch(printDoc.PrintFooterOffset, oldUnit) * dDivise;
-                printDoc.PrintTitleOffset = zalvevikPrintDocument.ConvertToInch(printDoc.PrintTitleOffset, oldUnit) * dDivise;
-                printDoc.PrintSubTitleOffset = zalvevikPrintDocument.ConvertToInch(printDoc.PrintSubTitleOffset, oldUnit) * dDivise;
                 printDoc.PrintMarginLeft = zalvevikPrintDocument.ConvertToInch(printDoc.PrintMarginLeft, oldUnit) * dDivise;
                 printDoc.PrintMarginRight = zalvevikPrintDocument.ConvertToInch(printDoc.PrintMarginRight, oldUnit) * dDivise;
                 printDoc.PrintMarginTop = zalvevikPrintDocument.ConvertToInch(printDoc.PrintMarginTop, oldUnit) * dDivise;

@@ -32,10 +32,10 @@ namespace Zalvevik.WinControl
         /// </summary>
         private void PaintHeader(Graphics graphics, Rectangle rect, int nXScroll)
         {
-            // In Columns mode nAccWidth is the running left offset. In the other mode it holds
-            // only the previous drawn cell's width, or the leading column's width before the first
-            // cell. nAccTrans counts skipped visible columns, and nAccBoundsW sums drawn widths so
-            // the loop stops once the strip is full.
+            // nAccWidth is the running left offset: in Columns mode over every visible column, in
+            // the other mode over the leading column and the cells drawn so far. nAccTrans counts
+            // skipped visible columns, and nAccBoundsW sums drawn widths so the loop stops once the
+            // strip is full.
             int nAccWidth = 0;
             int nAccTrans = 0;
             int nAccBoundsW = 0;
@@ -351,13 +351,14 @@ namespace Zalvevik.WinControl
                             bFirst = true;
                         } // if
 
-                        // rcItem.X advances by the previous cell's width held in nAccWidth.
-                        // Example: leading width 20, scroll 1, visible widths 100, 80 and 60. The
-                        // 100 column is skipped, the 80 column starts at rect.X + 20 and the 60
-                        // column at rect.X + 100, before any one-pixel border shifts.
+                        // rcItem.X is the strip's left plus nAccWidth, so a one-pixel border
+                        // shift of one cell is not carried into the next. Example: leading width
+                        // 20, scroll 1, visible widths 100, 80 and 60. The 100 column is skipped,
+                        // the 80 column starts at rect.X + 20 and the 60 column at rect.X + 100,
+                        // before any one-pixel border shifts.
                         nLastRight  = Columns[i].Width;
 
-                        rcItem.X += nAccWidth;
+                        rcItem.X = rect.X + nAccWidth;
                         rcItem.Width = nLastRight;
 
                         // Same colour and fill resolution as in the pixel-scrolling branch.
@@ -517,10 +518,10 @@ namespace Zalvevik.WinControl
                             PaintCtrlBorder(graphics, rcItem, enumBorder, m_clrBorderColor);
                         } // if
 
-                        // nAccWidth keeps this cell's base width for the next cell's step, and
-                        // nAccBoundsW grows by it for the stop test. The leading column's width is
-                        // never part of that sum.
-                        nAccWidth       = nLastRight;
+                        // nAccWidth and nAccBoundsW grow by this cell's base width, the one for the
+                        // next cell's position and the other for the stop test. The leading
+                        // column's width is never part of nAccBoundsW.
+                        nAccWidth       += nLastRight;
                         nAccBoundsW     = nAccBoundsW + nLastRight;
                         rcItem.Y        = rect.Y;
                         rcItem.Height   = HeaderHeight;
@@ -546,6 +547,7 @@ namespace Zalvevik.WinControl
         private void PaintBorderXP(Graphics graphics, Rectangle rect, int nColumn, enumBorderType enumBorder, Color clrBorder)
         {
             int multi = 0;
+            // Each pen is disposed as soon as its line is drawn.
             Pen pen;
             Rectangle rc = rect;
 
@@ -555,6 +557,7 @@ namespace Zalvevik.WinControl
             {
                 pen = new Pen(Color.FromArgb(203, 199, 184), 1.0f);
                 graphics.DrawLine(pen, rc.X, rc.Bottom - 1, rc.Right - 1, rc.Bottom - 1);
+                pen.Dispose();
             }
             else  if (m_enumColHeaderStatus == enumColHeaderStatus.Over &&
                       nColumn == m_nMouseColHeader)
@@ -564,24 +567,30 @@ namespace Zalvevik.WinControl
                 // 3.
                 pen = new Pen(Color.FromArgb(248, 169, 0), 1.0f);
                 graphics.DrawLine(pen, rc.X, rc.Bottom - 3, rc.Right - 1, rc.Bottom - 3);
+                pen.Dispose();
 
                 pen = new Pen(Color.FromArgb(252, 194, 71), 1.0f);
                 graphics.DrawLine(pen, rc.X + 1, rc.Bottom - 2, rc.Right - 2, rc.Bottom - 2);
+                pen.Dispose();
 
                 pen = new Pen(Color.FromArgb(248, 179, 31), 1.0f);
                 graphics.DrawLine(pen, rc.X + 2, rc.Bottom - 1, rc.Right - 3, rc.Bottom - 1);
+                pen.Dispose();
             }
             else
             {
                 // Idle column: three full-width rows on the bottom three pixel rows.
                 pen = new Pen(Color.FromArgb(226, 222, 205), 1.0f);
                 graphics.DrawLine(pen, rc.X, rc.Bottom - 3, rc.Right - 1, rc.Bottom - 3);
+                pen.Dispose();
 
                 pen = new Pen(Color.FromArgb(214, 210, 194), 1.0f);
                 graphics.DrawLine(pen, rc.X, rc.Bottom - 2, rc.Right - 1, rc.Bottom - 2);
+                pen.Dispose();
 
                 pen = new Pen(Color.FromArgb(203, 199, 184), 1.0f);
                 graphics.DrawLine(pen, rc.X, rc.Bottom - 1, rc.Right - 1, rc.Bottom - 1);
+                pen.Dispose();
             } // if
 
             // Side separators are skipped only for the pressed column.
@@ -618,6 +627,7 @@ namespace Zalvevik.WinControl
                         pen = new Pen(clrBorder, 1.0f);
                     } // if
                     graphics.DrawLine(pen, rc.X + multi, rc.Y + 3, rc.X + multi, rc.Bottom - 5);
+                    pen.Dispose();
 
                     if (enumBorder == enumBorderType.Raised || enumBorder == enumBorderType.RaisedThin)
                     {
@@ -632,6 +642,7 @@ namespace Zalvevik.WinControl
                         pen = new Pen(clrBorder, 1.0f);
                     } // if
                     graphics.DrawLine(pen, rc.Right - 1, rc.Y + 3, rc.Right - 1, rc.Bottom - 5);
+                    pen.Dispose();
                 }
             } // if
         } // PaintBorderXP
@@ -708,7 +719,7 @@ namespace Zalvevik.WinControl
             Rectangle rectStart  = Rectangle.Empty;
             Rectangle rectEnd    = Rectangle.Empty;
             Color  colorFore     = Color.Empty;
-            StringFormat strForm = StringFormat.GenericDefault;
+            StringFormat strForm = new StringFormat(StringFormat.GenericDefault);
 
             int nLevel  = -1;
             Point point = Point.Empty;
@@ -817,6 +828,7 @@ namespace Zalvevik.WinControl
                     BodyFont == null ? this.Parent.Font : BodyFont, colorFore,
                     rcLine, ContentAlignment.TopLeft, strForm);
             } // if
+            strForm.Dispose();
         } // PaintItemBodyText
 
         /// <summary>
@@ -840,7 +852,7 @@ namespace Zalvevik.WinControl
             Rectangle rectLine       = rcLine;
             Rectangle rectImg        = Rectangle.Empty;
             Rectangle rectLineBack   = rcLine;
-            StringFormat strF        = StringFormat.GenericDefault;
+            StringFormat strF        = new StringFormat(StringFormat.GenericDefault);
             // Null means the item's own settings are used throughout.
             zalvevikCellFormat colForm    = objItem.GetCellFormat(0);
             GraphicsState gState     = GP.Save();

@@ -331,7 +331,7 @@ namespace Zalvevik.WinControl
 							}
 						}
 						if ((m_enumBorderType == enumBorderType.Regular || m_enumBorderType == enumBorderType.RoundedEdge) && 
-							(ItemBorder == enumBorderType.Regular || ItemBorder == enumBorderType.RoundedEdge))
+							(SelectedBorder == enumBorderType.Regular || SelectedBorder == enumBorderType.RoundedEdge))
 						{
 							rcLine.Width++;
 						}

@@ -46,7 +46,7 @@ namespace Zalvevik.WinControl
       Color clrFore = Color.Empty;
       Color clrBack = Color.Empty;
       Rectangle rcBack = rcLine, rcImage = Rectangle.Empty, rcRect = rcLine;
-      StringFormat strFormat = StringFormat.GenericDefault;
+      StringFormat strFormat = new StringFormat(StringFormat.GenericDefault);
       // The clip set below would otherwise stay on the caller's Graphics; Restore at the end puts
       // back the saved clip and transform.
       GraphicsState state = GP.Save();
@@ -235,6 +235,7 @@ namespace Zalvevik.WinControl
       {
         ZalvevikControlPaint.DrawText(GP, objItem.Text, fntFont, clrFore, rcBack, caTextAlign, strFormat);
       }
+      strFormat.Dispose();
       GP.Restore(state);
     }
     #endregion
@@ -249,7 +250,7 @@ namespace Zalvevik.WinControl
       Rectangle rcTitle = rect;
       Rectangle rcInside = rect;
       int iSize = 0;
-      StringFormat sfRead = StringFormat.GenericDefault;
+      StringFormat sfRead = new StringFormat(StringFormat.GenericDefault);
 
       sfRead.HotkeyPrefix = HotkeyPrefix.None;
 
@@ -299,6 +300,7 @@ namespace Zalvevik.WinControl
         sfRead.Trimming = StringTrimming.EllipsisCharacter;
         ZalvevikControlPaint.DrawForeGround(graphics, this.TitleText, this.TitleFont, this.TitleForeColor, this.TitleAlign, sfRead, rcInside);
       }
+      sfRead.Dispose();
 
       // The border rectangle is moved up and left by one pixel and enlarged only when the control
       // border and the title border are both Regular or RoundedEdge.

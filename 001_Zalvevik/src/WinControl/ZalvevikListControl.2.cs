@@ -539,7 +539,7 @@ namespace Zalvevik.WinControl
 
 				// Zoom scales by the smaller of the two ratios so the whole image fits. Example:
 				// bounds 120x100 and image 100x50 give ratios 1.2 and 2. The width becomes 120,
-				// the height becomes (int)(60 + .5) = 60, and Y becomes (100 - 60) / 2 = 20.
+				// the height becomes (int)(60 + .5) = 60, and Y moves down by (100 - 60) / 2 = 20.
 				if(szZoomW < szZoomH)
 				{
 					rcLayout.Width = rcBounds.Width;
@@ -547,9 +547,9 @@ namespace Zalvevik.WinControl
 
 					if(rcBounds.Y >= 0)
 					{
-						// The centring offset replaces Y instead of being added to it, and it is
-						// skipped when the bounds start above zero.
-						rcLayout.Y = (rcBounds.Height - rcLayout.Height) / 2;
+						// The centring offset is added to the bounds' Y, and it is skipped when
+						// the bounds start above zero.
+						rcLayout.Y += (rcBounds.Height - rcLayout.Height) / 2;
 					}
 				}
 				else
@@ -559,9 +559,9 @@ namespace Zalvevik.WinControl
 
 					if(rcBounds.X >= 0)
 					{
-						// Same for X: the offset replaces X, and it is skipped when the bounds
+						// Same for X: the offset is added to X, and it is skipped when the bounds
 						// start left of zero.
-						rcLayout.X = (rcBounds.Width - rcLayout.Width) / 2;
+						rcLayout.X += (rcBounds.Width - rcLayout.Width) / 2;
 					}
 				}
 				break;

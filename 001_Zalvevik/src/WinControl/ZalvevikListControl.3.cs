@@ -184,7 +184,7 @@ namespace Zalvevik.WinControl
             Rectangle rcImage = rcCell;
             Font fntCell = null;
             Color clrText = Color.Empty;
-            StringFormat format = StringFormat.GenericDefault;
+            StringFormat format = new StringFormat(StringFormat.GenericDefault);
 			ContentAlignment aText = ContentAlignment.MiddleLeft;
 			ContentAlignment aImage = ContentAlignment.MiddleLeft;
 			string sCellText = objItem.GetCellText(nColumn);
@@ -336,8 +336,11 @@ namespace Zalvevik.WinControl
             if (nIndex >= 0)
 			{
                 rcImage = rcText;
+                // Each read of ImageList.Images makes a new bitmap, so the image is read once and
+                // disposed after the layout below.
+                Image imgCell = ImageList.Images[nIndex];
                                 
-				PaintImageInRect(GP, rcImage, ImageList.Images[nIndex], aImage, objItem.ImageOffset);
+				PaintImageInRect(GP, rcImage, imgCell, aImage, objItem.ImageOffset);
 
                 // A left-aligned image pushes the text right. With a 16-pixel image and an
                 // ImageOffset.X of 2, the text moves 19 pixels and narrows by 19. A right-aligned
@@ -349,16 +352,17 @@ namespace Zalvevik.WinControl
                     case ContentAlignment.BottomLeft:
                         Point p;
                         p = objItem.ImageOffset;
-						rcText.Offset(p.X + ImageList.Images[nIndex].Width + 1, 0);
-                        rcText.Width = rcText.Width - (objItem.ImageOffset.X + (ImageList.Images[nIndex].Width ) + 1);
+						rcText.Offset(p.X + imgCell.Width + 1, 0);
+                        rcText.Width = rcText.Width - (objItem.ImageOffset.X + (imgCell.Width ) + 1);
 						break;
                     case ContentAlignment.TopRight:		
                     case ContentAlignment.MiddleRight:	
                     case ContentAlignment.BottomRight:
-						rcText.Width -= ImageList.Images[nIndex].Width + 1;
+						rcText.Width -= imgCell.Width + 1;
                         rcText.Width = rcText.Width + objItem.ImageOffset.X;
 						break;
                 }
+                imgCell.Dispose();
 			}
 
 
@@ -403,6 +407,7 @@ namespace Zalvevik.WinControl
             format.Trimming = StringTrimming.EllipsisCharacter;
             
             ZalvevikControlPaint.DrawText(GP, sCellText, fntCell, clrText, rcText, aText, format);
+            format.Dispose();
 			
             // Restoring the saved state undoes every SetClip made above.
             GP.Restore(gsaved);
@@ -953,7 +958,7 @@ namespace Zalvevik.WinControl
             Rectangle rcImage = rcLine;
             Font fntText = null;
             Color clrText = Color.Empty;
-            StringFormat format = StringFormat.GenericDefault;
+            StringFormat format = new StringFormat(StringFormat.GenericDefault);
             ContentAlignment enText = ContentAlignment.MiddleLeft;
             ContentAlignment enImage = ContentAlignment.MiddleLeft;
             GraphicsState gsaved = GP.Save();
@@ -1058,7 +1063,9 @@ namespace Zalvevik.WinControl
             if (nIndex >= 0)
             {
                 rcImage = rcItem;
-                PaintImageInRect(GP, rcImage, ImageList.Images[nIndex], enImage, objItem.ImageOffset);
+                // Read once, as in PrintCellText, and disposed after the layout.
+                Image imgHeader = ImageList.Images[nIndex];
+                PaintImageInRect(GP, rcImage, imgHeader, enImage, objItem.ImageOffset);
 
                 // Shifts the text away from the image exactly as in PrintCellText: left images
                 // push it right, right images narrow it.
@@ -1069,16 +1076,17 @@ namespace Zalvevik.WinControl
                     case ContentAlignment.BottomLeft:
                         Point p;
                         p = objItem.ImageOffset;
-						rcItem.Offset(p.X + ImageList.Images[nIndex].Width + 1 , 0);
-                        rcItem.Width = rcItem.Width - (objItem.ImageOffset.X + (ImageList.Images[nIndex].Width) + 1);
+						rcItem.Offset(p.X + imgHeader.Width + 1 , 0);
+                        rcItem.Width = rcItem.Width - (objItem.ImageOffset.X + (imgHeader.Width) + 1);
                         break;
                     case ContentAlignment.TopRight:
                     case ContentAlignment.MiddleRight:
                     case ContentAlignment.BottomRight:
-                        rcItem.Width -= ImageList.Images[nIndex].Width + 1;
+                        rcItem.Width -= imgHeader.Width + 1;
                         rcItem.Width = rcItem.Width + objItem.ImageOffset.X;
                         break;
                 }
+                imgHeader.Dispose();
             }
 
             // Header text always stays on one line and ends with an ellipsis if it is cut off,
@@ -1107,6 +1115,7 @@ namespace Zalvevik.WinControl
 				fntText = Font;
 
             ZalvevikControlPaint.DrawText(GP, objItem.Text, fntText, clrText, rcItem, enText, format);
+            format.Dispose();
 
             // Restoring undoes the clips set for the indented text area.
             GP.Restore(gsaved);

@@ -217,7 +217,7 @@ namespace Zalvevik.WinControl
 			Rectangle rcItem = Rectangle.Empty;
 			Rectangle rcBody = Rectangle.Empty;
 			Color itemForeColor = Color.Empty;
-			StringFormat strFormat = StringFormat.GenericDefault;
+			StringFormat strFormat = new StringFormat(StringFormat.GenericDefault);
 
 			int nLevel = -1;
 			Point ptLevelEnd = Point.Empty;
@@ -278,6 +278,7 @@ namespace Zalvevik.WinControl
 				// Falls back to the parent's font when no BodyFont is set.
 				ZalvevikControlPaint.DrawText(GP, objItem.Body, (BodyFont == null) ? Parent.Font : BodyFont, itemForeColor, rcLine, ContentAlignment.TopLeft, strFormat);
 			}
+			strFormat.Dispose();
 		}
 		/// <summary>
 		/// Draws one boolean cell. Empty, "0", "F" or "FALSE" in any case means unchecked, and any
@@ -330,8 +331,8 @@ namespace Zalvevik.WinControl
 				}
 				case enumCheckBox.Flat:
 				{
-					rcCheck = AlignRectangle(szImage, rcItem, checkAlign);
 					szImage = new Size(Math.Min(szImage.Width, rcItem.Width), Math.Min(szImage.Height, rcItem.Height));
+					rcCheck = AlignRectangle(szImage, rcItem, checkAlign);
 					// The flat box is drawn 2 pixels larger than the 13x13 default, so it is
 					// 15x15.
 					rcCheck.Height += 2;
@@ -341,8 +342,8 @@ namespace Zalvevik.WinControl
 				}
 				case enumCheckBox.Standard:
 				{
-					rcCheck = AlignRectangle(szImage, rcItem, checkAlign);
 					szImage = new Size(Math.Min(szImage.Width, rcItem.Width), Math.Min(szImage.Height, rcItem.Height));
+					rcCheck = AlignRectangle(szImage, rcItem, checkAlign);
 					ControlPaint.DrawCheckBox(GP, rcCheck, ctrlState);
 					break;
 				}

@@ -146,6 +146,9 @@ namespace Zalvevik.WinControl
                     }
                     else
                     {
+                        // No row drag starts, so a press on a locked row's sizer counts as a
+                        // node press for the selection below.
+                        bDragLine = false;
                         if(objNode != null)
                         {							
                             this.m_enumDragStatus = enumDragStatus.None;
@@ -735,10 +738,11 @@ namespace Zalvevik.WinControl
                     }
                 }
             }
-            // The delta, drag status and drag-out candidate are cleared on every release, so the
-            // next press always starts from no drag.
+            // The delta, drag status, pending sort column and drag-out candidate are cleared on
+            // every release, so the next press always starts from no drag and no sort.
             this.m_nDelta = 0;
             this.m_enumDragStatus = enumDragStatus.None;
+            this.m_objSortColumn = null;
 
             this.m_startDragOutItem = null;
             this.m_ptDragPoint = new Point(-1 , -1);

@@ -1532,32 +1532,17 @@ namespace Zalvevik.WinControl
 		{
 			get
 			{
-				// Never returns None after an assignment, because the setter replaces None with
-				// Lowered.
 				return m_enumSelectedBorderType;
 			}
 			set
 			{
-				// This comparison uses the incoming value before substitution, so assigning None
-				// while Lowered is stored passes the check and repaints.
 				if (m_enumSelectedBorderType == value)
 				{
 					return;
 				}
-				// None is not stored: it is replaced by Lowered. Assigning None therefore reads
-				// back as Lowered.
-				if (value == enumBorderType.None)
-				{
-					// Lowered is the substitute for None.
-					m_enumSelectedBorderType = enumBorderType.Lowered;
-				}
-				else
-				{
-					// Any other border type is stored as given.
-					m_enumSelectedBorderType = value;
-				}
-				// Called for every value that passed the equality check, including a None that
-				// becomes Lowered.
+				// Every border type is stored as given, None (the default) included.
+				m_enumSelectedBorderType = value;
+				// Called for every value that passed the equality check.
 				Invalidate();
 			}
 		}

@@ -279,11 +279,11 @@ namespace Zalvevik.WinControl {
                 objItem.EnsureVisible();
             } else {
                 // With no node given, EnsureVisible runs on every top-level node and the view then
-                // scrolls to the first one.
+                // scrolls to the first one; an empty list has none, and ScrollTo does nothing.
                 for (Int32 num = 0; num < this.Nodes.Count; num++) {
                     this.Nodes[num].EnsureVisible();
                 }
-                objItem = this.Nodes[0];
+                objItem = this.Nodes.Count > 0 ? this.Nodes[0] : null;
             }
             // A temporary Graphics is created so ScrollTo can measure row heights, and it is
             // disposed as soon as scrolling is done.
@@ -498,6 +498,8 @@ namespace Zalvevik.WinControl {
             // The reference check stops the same collection from subscribing NodesSorted twice,
             // which would run the re-anchoring twice on each sort.
             if (this.m_arrNodeItems != objItems) {
+                // The old collection's sorts no longer re-anchor this control.
+                this.m_arrNodeItems.Sorted -= new NodeItemCollection.SortedHandler(this.NodesSorted);
                 this.m_arrNodeItems = objItems;
                 this.m_arrNodeItems.Sorted += new NodeItemCollection.SortedHandler(this.NodesSorted);
             }
@@ -822,6 +824,7 @@ namespace Zalvevik.WinControl {
                     rectangle.Y += num2;
                     rectangle.Height -= num2;
                     this.PaintItems(gR, rectangle, objNodes, nXScroll);
+                    gR.Dispose();
                     // The copy to the screen is skipped when the area is 2 pixels or less in
                     // either direction.
                     if ((rect.Width > 2) && (rect.Height > 2)) {
@@ -914,6 +917,7 @@ namespace Zalvevik.WinControl {
                     rectangle.Y += num2 + nHeaderHeight;
                     rectangle.Height -= num2 + nHeaderHeight;
                     this.PaintItems(gR, rectangle, objNodes, nXScroll);
+                    gR.Dispose();
                     if ((rect.Width > 2) && (rect.Height > 2)) {
                         graphics.DrawImageUnscaled(this.m_bmpList, rect);
                     }

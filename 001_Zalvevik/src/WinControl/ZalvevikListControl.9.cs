@@ -43,7 +43,7 @@ namespace Zalvevik.WinControl {
 			Rectangle rcText = rcCell;
 			Rectangle rcTextBounds = Rectangle.Empty;
 			Rectangle rcImage = rcCell;
-			StringFormat objFormat = StringFormat.GenericDefault;
+			StringFormat objFormat = new StringFormat(StringFormat.GenericDefault);
 			System.Drawing.Drawing2D.GraphicsState objState = GP.Save();
 			zalvevikColumnFormat format = Columns[nColumn].Format;
 			ContentAlignment eTextAlign = ContentAlignment.MiddleLeft;
@@ -159,7 +159,8 @@ namespace Zalvevik.WinControl {
 				}
 			}
 
-			rcCell.Offset(ptAltOffset);
+			// The cell format's alignment offset moves the text area, and the image placed in it.
+			rcText.Offset(ptAltOffset);
 			
 			// Determine text alignment
 			if(objCellFormat != null && objCellFormat.TextAlign != 0) 
@@ -566,12 +567,12 @@ namespace Zalvevik.WinControl {
 				
 			switch(eType) 
 			{
-				// Flat boxes are aligned as 13 by 13 and then drawn two pixels larger in each
-				// direction.
+				// Each box is capped to the cell before it is aligned. Flat boxes are aligned as
+				// 13 by 13 and then drawn two pixels larger in each direction.
 				case enumCheckBox.Flat :
 					// Calculate Checkbox Rectangle
-					rcCheckBox = AlignRectangle(szBox, rcItem, eAlign);
 					szBox = new Size(Math.Min(szBox.Width, rcItem.Width), Math.Min(szBox.Height, rcItem.Height));
+					rcCheckBox = AlignRectangle(szBox, rcItem, eAlign);
 
 					// Paint Checkbox
 					rcCheckBox.Height = rcCheckBox.Height + 2;
@@ -580,8 +581,8 @@ namespace Zalvevik.WinControl {
 					break;
 				case enumCheckBox.Standard :
 					// Calculate Checkbox Rectangle
-					rcCheckBox = AlignRectangle(szBox, rcItem, eAlign);
 					szBox = new Size(Math.Min(szBox.Width, rcItem.Width), Math.Min(szBox.Height, rcItem.Height));
+					rcCheckBox = AlignRectangle(szBox, rcItem, eAlign);
 
 					// Paint Checkbox
 					ControlPaint.DrawCheckBox(GP, rcCheckBox, eState);
@@ -595,8 +596,8 @@ namespace Zalvevik.WinControl {
 						// top-left point.
 						szBox = CheckBoxRenderer.GetGlyphSize(GP, eBoxState);
 					}
-					rcCheckBox = AlignRectangle(szBox, rcItem, eAlign);
 					szBox = new Size(Math.Min(szBox.Width, rcItem.Width), Math.Min(szBox.Height, rcItem.Height));
+					rcCheckBox = AlignRectangle(szBox, rcItem, eAlign);
 
 					// Paint Checkbox
 					if(Application.RenderWithVisualStyles == true) 
@@ -859,7 +860,7 @@ namespace Zalvevik.WinControl {
 			string strText = string.Empty;
 			Rectangle rcText = rect;
 			Rectangle rcImage = rect;
-			StringFormat objFormat = StringFormat.GenericDefault;
+			StringFormat objFormat = new StringFormat(StringFormat.GenericDefault);
 			ContentAlignment textAlign = ContentAlignment.MiddleCenter;
 			ContentAlignment imageAlign = ContentAlignment.MiddleCenter; 
 
@@ -950,8 +951,8 @@ namespace Zalvevik.WinControl {
 				objFormat.Trimming = StringTrimming.EllipsisCharacter;
 
 				ZalvevikControlPaint.DrawText(graphics, strText,	HeaderFont, objHeaderColor, rcText, textAlign, objFormat);
-				objFormat.Dispose();
 			}
+			objFormat.Dispose();
 		}
 		#endregion
 	}

@@ -254,7 +254,7 @@ namespace Zalvevik.WinControl
 		}
 
 		/// <summary>
-		/// BodyVisible and Tag are not set here, so they keep whatever values they already had.
+		/// Tag is not set here, so it keeps whatever value it already had.
 		/// </summary>
 		[EditorBrowsable(EditorBrowsableState.Never), Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), Localizable(true), Bindable(false)]
 		public virtual void SetDefaults()
@@ -265,6 +265,7 @@ namespace Zalvevik.WinControl
 			m_nSelectedIndex   = -1;
 			m_nHorzGridWidth   = -1;
 			m_bChecked         = false;
+			m_bBodyVisible     = false;
 			m_bHeader          = false;
 			m_bReadOnly        = false;
 			m_bSelected        = false;
@@ -388,9 +389,9 @@ namespace Zalvevik.WinControl
 		}
 
 		/// <summary>
-		/// Display order after this item: this item's first child when the tested item is expanded,
-		/// else the next sibling, else the next sibling of the nearest ancestor that has one. A
-		/// hidden item first falls back to its previous visible node. Null means the end of the
+		/// Display order after the tested item: its first child when it is expanded, else its next
+		/// sibling, else the next sibling of its nearest ancestor that has one. The tested item is
+		/// this item, or for a hidden item its previous visible node. Null means the end of the
 		/// tree.
 		/// </summary>
 		public zalvevikNodeItem NextVisibleNode()
@@ -406,13 +407,13 @@ namespace Zalvevik.WinControl
 			if (objTest != null)
 			{		
 				if (objTest.IsExpanded)
-					objReturn = FirstNode;
+					objReturn = objTest.FirstNode;
 		
 				if (objReturn == null)
-					objReturn = NextNode;
+					objReturn = objTest.NextNode;
 
 				if (objReturn == null)
-					objReturn = NextVisibleBrach(this);
+					objReturn = NextVisibleBrach(objTest);
 			}
 
 			return objReturn;
@@ -422,7 +423,7 @@ namespace Zalvevik.WinControl
 		/// Climbs ancestors. For C under B under root A, it returns B's next sibling if there is
 		/// one, otherwise A's next sibling, otherwise null.
 		/// </summary>
-		private zalvevikNodeItem NextVisibleBrach(zalvevikNodeItem objItem)
+		internal zalvevikNodeItem NextVisibleBrach(zalvevikNodeItem objItem)
 		{
 			if (objItem == null) return null;
 

@@ -742,9 +742,9 @@ namespace Zalvevik.WinControl
             Rectangle rect = rcLine;
             Font font = null;
             Color clr = Color.Empty;
-            // StringFormat.GenericDefault returns a new object on each call, so changing its flags
-            // here affects only this row.
-            StringFormat sFormat = StringFormat.GenericDefault;
+            // StringFormat.GenericDefault is shared by the whole process, so this row changes the
+            // flags of its own copy, disposed once the text is drawn.
+            StringFormat sFormat = new StringFormat(StringFormat.GenericDefault);
             ContentAlignment textAlign = ContentAlignment.MiddleLeft;
             // The graphics state is saved before any SetClip, so the Restore at the end removes
             // whatever clip the branches set.
@@ -870,6 +870,7 @@ namespace Zalvevik.WinControl
                 clr = ForeColor;
             font = objItem.Font != null ? objItem.Font : Font;
             ZalvevikControlPaint.DrawText(GP, objItem.Text, font, clr, rcOrg, textAlign, sFormat);
+            sFormat.Dispose();
             GP.Restore(gsClip);
         }
         /// <summary>
@@ -881,7 +882,7 @@ namespace Zalvevik.WinControl
             Rectangle textRect = rect;
             Rectangle rectFrame = rect;
             int nBorder = 0;
-            StringFormat format = StringFormat.GenericDefault;
+            StringFormat format = new StringFormat(StringFormat.GenericDefault);
             textRect.Height = TitleHeight;
             // With PrintPageControl true the title's own colours and fill type are used. Otherwise
             // PrintTitleBackColor is applied as a solid fill with no gradient colours.
@@ -926,6 +927,7 @@ namespace Zalvevik.WinControl
                 ZalvevikControlPaint.DrawForeGround(graphics, TitleText, TitleFont, PrintPageControl ? TitleForeColor : PrintTitleForeColor,
                     TitleAlign, format, rectFrame);
             }
+            format.Dispose();
             if (m_enumBorderType == enumBorderType.Regular ||
                 m_enumBorderType == enumBorderType.RoundedEdge)
             {
@@ -960,7 +962,7 @@ namespace Zalvevik.WinControl
             String sText = String.Empty;
             Rectangle rectImage = rect;
             Rectangle rectText = rect;
-            StringFormat sFormat = StringFormat.GenericDefault;
+            StringFormat sFormat = new StringFormat(StringFormat.GenericDefault);
             ContentAlignment textAlign = ContentAlignment.MiddleCenter;
             ContentAlignment imageAlign = ContentAlignment.MiddleCenter;
             // Borders thinner than 2 pixels, and Lowered borders, get one extra pixel of inset, so
@@ -1043,8 +1045,8 @@ namespace Zalvevik.WinControl
                 sFormat.FormatFlags |= StringFormatFlags.NoWrap;
                 sFormat.Trimming = StringTrimming.EllipsisCharacter;
                 ZalvevikControlPaint.DrawText(graphics, sText, HeaderFont, clrText, rectText, textAlign, sFormat);
-                sFormat.Dispose();
             }
+            sFormat.Dispose();
         }
         #endregion
     }

@@ -312,10 +312,11 @@ namespace Zalvevik.WinControl
 				objNode.Selected = bSelected;
 				objNode = bDown ? objNode.NextVisibleNode() : objNode.PrevVisibleNode();
 			}
-			// Gives the target node the final selection state; skipped when the walk ran out of
-			// nodes before reaching it.
+			// The target node ends the range, so it stays selected even when the walk was
+			// deselecting toward the anchor; skipped when the walk ran out of nodes before
+			// reaching it.
 			if(objNode != null)
-				objNode.Selected = bSelected;
+				objNode.Selected = true;
 		}
 		/// <summary>
 		/// Extends or shrinks the range selection from the current node to nextNodeItem. Moving in
@@ -445,10 +446,11 @@ namespace Zalvevik.WinControl
 				// Collapse branch: the visible descendants are searched before Collapse, because
 				// afterwards they are no longer reachable through NextVisibleNode.
 				objTestNodeItem = objNodeItem;
-				// The search runs up to NextNode, or to the last node when NextNode is null.
+				// The search runs up to the node after the branch: NextNode, else the next sibling
+				// of the nearest ancestor that has one, else the end of the list.
 				objEndNodeItem = objNodeItem.NextNode;
 				if(objEndNodeItem == null)
-					objEndNodeItem = FindLastNode();
+					objEndNodeItem = objNodeItem.NextVisibleBrach(objNodeItem);
 
 				objTestNodeItem = objTestNodeItem.NextVisibleNode();
 
@@ -499,6 +501,11 @@ namespace Zalvevik.WinControl
 			//	of visibility is it's children, so loop until we run out of items
 			if(objEndNodeItem == null)
 				objEndNodeItem = FindLastNode();
+
+			// A node just above the top line has that line as its end node, which would end the
+			// forward pass at once with the node still off screen; it becomes the top line.
+			if(objEndNodeItem == m_topNodeItem)
+				m_topNodeItem = objTestNodeItem = objNodeItem;
 
 			// Forward pass: if the line after the block is reached within the items height, the
 			// current top already shows the node and nothing changes.
@@ -680,11 +687,11 @@ namespace Zalvevik.WinControl
 				case "FALSE":
 					eRendererState = System.Windows.Forms.VisualStyles.CheckBoxState.UncheckedNormal;
 					eBtnState = System.Windows.Forms.ButtonState.Normal;
-					// Without focus, ButtonState.Inactive is added, and for Custom style that
-					// selects the disabled image.
+					// Without focus, the renderer state is the disabled one and ButtonState.Inactive
+					// is added, which for Custom style selects the disabled image.
 					if(!Focused)
 					{
-						eRendererState |= System.Windows.Forms.VisualStyles.CheckBoxState.UncheckedDisabled;
+						eRendererState = System.Windows.Forms.VisualStyles.CheckBoxState.UncheckedDisabled;
 						eBtnState |= System.Windows.Forms.ButtonState.Inactive;
 					}
 					break;
@@ -693,7 +700,7 @@ namespace Zalvevik.WinControl
 					eBtnState = System.Windows.Forms.ButtonState.Checked;
 					if(!Focused)
 					{
-						eRendererState |= System.Windows.Forms.VisualStyles.CheckBoxState.CheckedDisabled;
+						eRendererState = System.Windows.Forms.VisualStyles.CheckBoxState.CheckedDisabled;
 						eBtnState |= System.Windows.Forms.ButtonState.Inactive;
 					}
 					break;
@@ -704,12 +711,12 @@ namespace Zalvevik.WinControl
 			{
 				// Flat and Standard use the fixed 13 by 13 size.
 				case enumCheckBox.Flat:
-					rcCheckBox = AlignRectangle(sz, rcItem, eAlign);
 					sz = new Size(Math.Min(sz.Width, rcItem.Width), Math.Min(sz.Height, rcItem.Height));
+					rcCheckBox = AlignRectangle(sz, rcItem, eAlign);
 					break;
 				case enumCheckBox.Standard:
-					rcCheckBox = AlignRectangle(sz, rcItem, eAlign);
 					sz = new Size(Math.Min(sz.Width, rcItem.Width), Math.Min(sz.Height, rcItem.Height));
+					rcCheckBox = AlignRectangle(sz, rcItem, eAlign);
 					break;
 				case enumCheckBox.System:
 					// The glyph size is measured through a temporary Graphics only when visual
@@ -721,8 +728,8 @@ namespace Zalvevik.WinControl
 							sz = System.Windows.Forms.CheckBoxRenderer.GetGlyphSize(g, eRendererState);
 						}
 					}
-					rcCheckBox = AlignRectangle(sz, rcItem, eAlign);
 					sz = new Size(Math.Min(sz.Width, rcItem.Width), Math.Min(sz.Height, rcItem.Height));
+					rcCheckBox = AlignRectangle(sz, rcItem, eAlign);
 					break;
 				case enumCheckBox.Custom:
 					if ((eBtnState & ButtonState.Inactive) != 0)
