@@ -225,7 +225,7 @@ Partial Class Form19
         Me.cbtnBack.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.cbtnBack.Size = New System.Drawing.Size(76, 23)
         Me.cbtnBack.TabIndex = 3
-        Me.cbtnBack.Text = "Next"
+        Me.cbtnBack.Text = "Back"
         Me.cbtnBack.UseVisualStyleBackColor = False
         '
         'cbtnNext
@@ -240,7 +240,7 @@ Partial Class Form19
         Me.cbtnNext.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.cbtnNext.Size = New System.Drawing.Size(76, 23)
         Me.cbtnNext.TabIndex = 2
-        Me.cbtnNext.Text = "Back"
+        Me.cbtnNext.Text = "Next"
         Me.cbtnNext.UseVisualStyleBackColor = False
         '
         'lblCurrentStatus
