@@ -4,7 +4,7 @@
  * from index FixedBars - 1 on as small buttons in a bottom strip; MultiColumn, collapsible lists
  * whose items stand in a grid. The lists are child controls (zalvevikExplorerList); one added to
  * Controls joins Lists. This part holds the settings, the events and the pointer handling;
- * zalvevikExplorerBar.2.cs lays out and paints. Every setting repaints.
+ * zalvevikExplorerBar.LayoutAndPaint.cs lays out and paints. Every setting repaints.
  */
 using System;
 using System.Collections;
