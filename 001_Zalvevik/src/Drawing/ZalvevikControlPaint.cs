@@ -341,16 +341,16 @@ namespace Zalvevik.Drawing
                         // so the bitmap is sized in device pixels; with an identity transform this
                         // is simply rcBack's size.
                         case enumFillType.HorizontalEdge:
-                            Point[] points = new Point[]{rcBack.Location, 
+                            Point[] ptsHorzCorners = new Point[]{rcBack.Location, 
                                     new Point(rcBack.Right, rcBack.Bottom)};
                             graphics.TransformPoints(CoordinateSpace.Device, 
-                                CoordinateSpace.Page, points);
-                            Size size = new Size(points[1].X - points[0].X, 
-                                points[1].Y - points[0].Y);
+                                CoordinateSpace.Page, ptsHorzCorners);
+                            Size szHorzBitmap = new Size(ptsHorzCorners[1].X - ptsHorzCorners[0].X, 
+                                ptsHorzCorners[1].Y - ptsHorzCorners[0].Y);
                             // The bitmap takes its resolution from the target Graphics. Inside it,
                             // everything is painted from the origin, and rcBack's offset is
                             // applied only when the bitmap is copied out.
-                            graBack = new Bitmap(size.Width, size.Height, graphics);
+                            graBack = new Bitmap(szHorzBitmap.Width, szHorzBitmap.Height, graphics);
                             graPaint = Graphics.FromImage(graBack);
                             rcPaint = new Rectangle(0, 0, rcBack.Width, rcBack.Height);
                             pt1 = new Point(0, 0);
@@ -386,13 +386,13 @@ namespace Zalvevik.Drawing
                             break;
                         // The same two-pass scheme as HorizontalEdge, turned vertical.
                         case enumFillType.VerticalEdge:
-                            Point[] points1 = new Point[]{rcBack.Location, 
+                            Point[] ptsVertCorners = new Point[]{rcBack.Location, 
                                     new Point(rcBack.Right, rcBack.Bottom)};
                             graphics.TransformPoints(CoordinateSpace.Device, 
-                                CoordinateSpace.Page, points1);
-                            Size size1 = new Size(points1[1].X - points1[0].X, 
-                                points1[1].Y - points1[0].Y);
-                            graBack = new Bitmap(size1.Width, size1.Height, graphics);
+                                CoordinateSpace.Page, ptsVertCorners);
+                            Size szVertBitmap = new Size(ptsVertCorners[1].X - ptsVertCorners[0].X, 
+                                ptsVertCorners[1].Y - ptsVertCorners[0].Y);
+                            graBack = new Bitmap(szVertBitmap.Width, szVertBitmap.Height, graphics);
                             graPaint = Graphics.FromImage(graBack);
                             rcPaint = new Rectangle(0, 0, rcBack.Width, rcBack.Height);
                             pt1 = new Point(0, 0);
@@ -457,10 +457,10 @@ namespace Zalvevik.Drawing
         {
             Brush brush = null;
             Point pt1, pt2, pt3, pt4, pt5, pt6, ptCenter;
-            // rc1 and rc2 start as copies of rcBack. Horizontal and Vertical narrow them into the
+            // rcStart and rcEnd start as copies of rcBack. Horizontal and Vertical narrow them into the
             // leading and trailing bands.
-            Rectangle rc1 = rcBack, rc2 = rcBack;
-            int len1 = 0, len2 = 0;
+            Rectangle rcStart = rcBack, rcEnd = rcBack;
+            int nStartLength = 0, nEndLength = 0;
 
             try
             {
@@ -484,33 +484,33 @@ namespace Zalvevik.Drawing
                                 // Fills the whole rectangle with clrColorMiddle, then paints a
                                 // band a fifth of the width at each end with a gradient into or
                                 // out of the middle colour; the right band is one pixel wider. For
-                                // Left 0 and Width 100, rc1 covers x 0 to 19 with From to Middle,
-                                // rc2 covers x 79 to 99 with Middle to To, and x 20 to 78 stay
+                                // Left 0 and Width 100, rcStart covers x 0 to 19 with From to Middle,
+                                // rcEnd covers x 79 to 99 with Middle to To, and x 20 to 78 stay
                                 // flat.
-                                len1 = len2 = rcBack.Width / 5;
-                                rc1.Width = len1;
-                                rc2.Width =  len2 + 1;
-                                rc2.X = rcBack.Right - rc2.Width;
+                                nStartLength = nEndLength = rcBack.Width / 5;
+                                rcStart.Width = nStartLength;
+                                rcEnd.Width =  nEndLength + 1;
+                                rcEnd.X = rcBack.Right - rcEnd.Width;
                                 // If the two bands would leave no room for a middle, the
                                 // two-colour Horizontal gradient is drawn instead.
-                                if (rcBack.Width > len1 + len2)
+                                if (rcBack.Width > nStartLength + nEndLength)
                                 {
                                     brush = new SolidBrush(clrColorMiddle);
                                     // The flat middle must be painted before the bands, so that
                                     // the bands overwrite its ends.
                                     graphics.FillRectangle(brush, rcBack);
                                     brush.Dispose();
-                                    pt1 = new Point(rc1.Left - 1, rc1.Top);
-                                    pt2 = new Point(rc1.Right, rc1.Top);
+                                    pt1 = new Point(rcStart.Left - 1, rcStart.Top);
+                                    pt2 = new Point(rcStart.Right, rcStart.Top);
                                     using (brush = new LinearGradientBrush(pt1, pt2, clrColorFrom, clrColorMiddle))
                                     {
-                                        graphics.FillRectangle(brush, rc1);
+                                        graphics.FillRectangle(brush, rcStart);
                                     }
-                                    pt1 = new Point(rc2.Left - 1, rc2.Top);
-                                    pt2 = new Point(rc2.Right, rc2.Top);
+                                    pt1 = new Point(rcEnd.Left - 1, rcEnd.Top);
+                                    pt2 = new Point(rcEnd.Right, rcEnd.Top);
                                     using (brush = new LinearGradientBrush(pt1, pt2, clrColorMiddle, clrColorTo))
                                     {
-                                        graphics.FillRectangle(brush, rc2);
+                                        graphics.FillRectangle(brush, rcEnd);
                                     }
                                 }
                                 else
@@ -522,28 +522,28 @@ namespace Zalvevik.Drawing
                                 // Vertical counterpart: a band of Height / 5 rows at the top, a
                                 // band one row taller at the bottom, and clrColorMiddle between
                                 // them.
-                                len1 = len2 = rcBack.Height / 5;
-                                rc1.Height = len1;
-                                rc2.Height = len2 + 1;
-                                rc2.Y = rcBack.Bottom - rc2.Height;
-                                if (rcBack.Height > len1 + len2)
+                                nStartLength = nEndLength = rcBack.Height / 5;
+                                rcStart.Height = nStartLength;
+                                rcEnd.Height = nEndLength + 1;
+                                rcEnd.Y = rcBack.Bottom - rcEnd.Height;
+                                if (rcBack.Height > nStartLength + nEndLength)
                                 {
                                     brush = new SolidBrush(clrColorMiddle);
                                     using (brush)
                                     {
                                         graphics.FillRectangle(brush, rcBack);
                                     }
-                                    pt1 = new Point(rc1.Left, rc1.Top - 1);
-                                    pt3 = new Point(rc1.Left, rc1.Bottom);
+                                    pt1 = new Point(rcStart.Left, rcStart.Top - 1);
+                                    pt3 = new Point(rcStart.Left, rcStart.Bottom);
                                     using (brush = new LinearGradientBrush(pt1, pt3, clrColorFrom, clrColorMiddle))
                                     {
-                                        graphics.FillRectangle(brush, rc1);
+                                        graphics.FillRectangle(brush, rcStart);
                                     }
-                                    pt1 = new Point(rc2.Left, rc2.Top - 1);
-                                    pt3 = new Point(rc2.Left, rc2.Bottom);
+                                    pt1 = new Point(rcEnd.Left, rcEnd.Top - 1);
+                                    pt3 = new Point(rcEnd.Left, rcEnd.Bottom);
                                     using (brush = new LinearGradientBrush(pt1, pt3, clrColorMiddle, clrColorTo))
                                     {
-                                        graphics.FillRectangle(brush, rc2);
+                                        graphics.FillRectangle(brush, rcEnd);
                                     }
                                 }
                                 else

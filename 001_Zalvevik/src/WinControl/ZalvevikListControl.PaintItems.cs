@@ -1018,10 +1018,10 @@ namespace Zalvevik.WinControl
 		/// </summary>
 		private void PaintPlusMinus(Graphics GP, zalvevikNodeItem objItem, ContentAlignment alignBox, ref Rectangle rcLine)
 		{
-			int		nvv = 0;
-			int		nnn = 0;
-			int		nnv = 0;
-			int		nnvv = 0;
+			int		nTopOffset = 0;
+			int		nPlusSize = 0;
+			int		nMinusSize = 0;
+			int		nBoxSize = 0;
 
 			Rectangle rcPlusMinus = rcLine;
 
@@ -1030,23 +1030,23 @@ namespace Zalvevik.WinControl
 			// gives 16 in a 20-pixel row but 10 in a 12-pixel row.
 			if (ImagePlus != null)
 			{
-				nnn = Math.Min(rcLine.Height - 2, ImagePlus.Height);
+				nPlusSize = Math.Min(rcLine.Height - 2, ImagePlus.Height);
 			}
 
 			if (ImageMinus != null)
 			{
-				nnv = Math.Min(rcLine.Height - 2, ImageMinus.Height);
+				nMinusSize = Math.Min(rcLine.Height - 2, ImageMinus.Height);
 			}
 
-			if (nnv != 0 || nnn != 0)
+			if (nMinusSize != 0 || nPlusSize != 0)
 			{
-				nnvv = Math.Max(nnv, nnn);
-				rcPlusMinus.Height = nnvv;
-				rcPlusMinus.Width = nnvv;
+				nBoxSize = Math.Max(nMinusSize, nPlusSize);
+				rcPlusMinus.Height = nBoxSize;
+				rcPlusMinus.Width = nBoxSize;
 			}
 			else
 			{
-				nnvv = 9;
+				nBoxSize = 9;
 				rcPlusMinus.Height = 9;
 				rcPlusMinus.Width = 9;
 			}
@@ -1056,19 +1056,19 @@ namespace Zalvevik.WinControl
 			// 5.
 			if (alignBox == ContentAlignment.TopLeft || alignBox == ContentAlignment.TopCenter || alignBox == ContentAlignment.TopRight)
 			{
-				nvv = 1;
+				nTopOffset = 1;
 			}
 			else if (alignBox == ContentAlignment.BottomLeft || alignBox == ContentAlignment.BottomCenter || alignBox == ContentAlignment.BottomRight)
 			{
-				nvv = rcLine.Height - nnvv - 1;
+				nTopOffset = rcLine.Height - nBoxSize - 1;
 			}
 			else
 			{
-				nvv = (rcLine.Height - nnvv) / 2;
+				nTopOffset = (rcLine.Height - nBoxSize) / 2;
 			}
 
 			// The box always sits 5 pixels in from the row's left edge.
-			rcPlusMinus.Offset(5, nvv);
+			rcPlusMinus.Offset(5, nTopOffset);
 
 			// A missing image for the current state falls back to a drawn box that keeps the size
 			// chosen above.
@@ -1089,19 +1089,16 @@ namespace Zalvevik.WinControl
 				rcPlusMinus.Height -= 1;
 				PaintCtrlBack(GP, rcPlusMinus, Color.White, Color.Empty, enumFillType.Solid);
 
-				Pen pen = null;
-				Pen pen1 = null;
-
-				pen1 = pen = new Pen(LineColor);
+				Pen pen = new Pen(LineColor);
 
 				GP.DrawRectangle(pen, rcPlusMinus);
 				rcPlusMinus.Inflate(-2, -2);
 				
-				GP.DrawLine(pen1, rcPlusMinus.Left, rcPlusMinus.Top + rcPlusMinus.Height / 2, rcPlusMinus.Right, rcPlusMinus.Top + rcPlusMinus.Height / 2);
+				GP.DrawLine(pen, rcPlusMinus.Left, rcPlusMinus.Top + rcPlusMinus.Height / 2, rcPlusMinus.Right, rcPlusMinus.Top + rcPlusMinus.Height / 2);
 				
 				if (!objItem.IsExpanded)
 				{
-					GP.DrawLine(pen1, rcPlusMinus.Left + rcPlusMinus.Width / 2, rcPlusMinus.Top, rcPlusMinus.Left + rcPlusMinus.Width / 2, rcPlusMinus.Bottom);
+					GP.DrawLine(pen, rcPlusMinus.Left + rcPlusMinus.Width / 2, rcPlusMinus.Top, rcPlusMinus.Left + rcPlusMinus.Width / 2, rcPlusMinus.Bottom);
 				}
 
 				pen.Dispose();
@@ -1109,8 +1106,8 @@ namespace Zalvevik.WinControl
 
 			// The content starts after the margin and the box; with the default 9-pixel box,
 			// rcLine moves 14 pixels right and loses 14 pixels of width.
-			rcLine.Offset(5 + nnvv, 0);
-			rcLine.Width -= 5 + nnvv;
+			rcLine.Offset(5 + nBoxSize, 0);
+			rcLine.Width -= 5 + nBoxSize;
 		}
 		#endregion #region Class Painting Methods
     }

@@ -33,7 +33,7 @@ namespace Zalvevik.WinControl
         private void PrintItem(Graphics GP, zalvevikNodeItem objItem, Rectangle rcLine, int nLine, int nColumn)
         {
             int nPreColWidth = 0;
-            int n = -1;
+            int nGridWidth = -1;
             // rcOrg keeps the full row bounds, because rcLine is shrunk and moved below for the
             // text and body while the border and leading column need the untouched rectangle.
             Rectangle rcOrg = rcLine;
@@ -109,17 +109,17 @@ namespace Zalvevik.WinControl
                         else
                             clrGrid = HorzGridColor;
                         if (objItem.HorzGridWidth > 0)
-                            n = objItem.HorzGridWidth;
+                            nGridWidth = objItem.HorzGridWidth;
                         else
-                            n = HorzGridWidth;
+                            nGridWidth = HorzGridWidth;
                         // Math.Max keeps the pen at least 1 pixel wide, even when both widths are
                         // zero or negative.
-                        using (Pen pen1 = new Pen(clrGrid, Math.Max(1, n)))
+                        using (Pen penGrid = new Pen(clrGrid, Math.Max(1, nGridWidth)))
                         {
                             // The line runs along the last pixel row of rcLine. The shrink and
                             // body conditions above are identical, so rcLine is either the full
                             // row or the body strip, and both end at the row's bottom.
-                            GP.DrawLine(pen1, rcLine.Left, rcLine.Bottom - 1, rcLine.Right - 1, rcLine.Bottom - 1);
+                            GP.DrawLine(penGrid, rcLine.Left, rcLine.Bottom - 1, rcLine.Right - 1, rcLine.Bottom - 1);
                         }
                     }
                    

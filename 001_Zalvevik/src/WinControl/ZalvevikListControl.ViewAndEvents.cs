@@ -237,8 +237,8 @@ namespace Zalvevik.WinControl {
             // so the result is the last node in visible order, not just the last entry of Nodes.
             // Returns null when Nodes is empty.
             zalvevikNodeItem item = (this.Nodes.Count > 0) ? this.Nodes[this.Nodes.Count - 1] : null;
-            for (zalvevikNodeItem item2 = item; item2 != null; item2 = item2.NextVisibleNode()) {
-                item = item2;
+            for (zalvevikNodeItem objNode = item; objNode != null; objNode = objNode.NextVisibleNode()) {
+                item = objNode;
             }
             return item;
         }
@@ -251,16 +251,16 @@ namespace Zalvevik.WinControl {
         /// to n10 fill 90 pixels.
         /// </summary>
         protected zalvevikNodeItem FirstNodeInViewport(Graphics GP, zalvevikNodeItem objNode) {
-            Int32 num = 0;
-            Int32 num2 = 0;
+            Int32 nTotalHeight = 0;
+            Int32 nLineHeight = 0;
             Rectangle listItemsRectangle = this.GetListItemsRectangle();
             zalvevikNodeItem item = objNode;
-            while (num <= listItemsRectangle.Height && item != null) {
-                num2 = this.LineItemHeight(GP, item);
-                num += num2;
+            while (nTotalHeight <= listItemsRectangle.Height && item != null) {
+                nLineHeight = this.LineItemHeight(GP, item);
+                nTotalHeight += nLineHeight;
                 // The loop only ends this way or by running past the first node, because it
                 // returns as soon as the total goes over the height.
-                if (num > listItemsRectangle.Height) {
+                if (nTotalHeight > listItemsRectangle.Height) {
                     return item.NextVisibleNode();
                 }
                 item = item.PrevVisibleNode();
@@ -280,16 +280,16 @@ namespace Zalvevik.WinControl {
             } else {
                 // With no node given, EnsureVisible runs on every top-level node and the view then
                 // scrolls to the first one; an empty list has none, and ScrollTo does nothing.
-                for (Int32 num = 0; num < this.Nodes.Count; num++) {
-                    this.Nodes[num].EnsureVisible();
+                for (Int32 nIndex = 0; nIndex < this.Nodes.Count; nIndex++) {
+                    this.Nodes[nIndex].EnsureVisible();
                 }
                 objItem = this.Nodes.Count > 0 ? this.Nodes[0] : null;
             }
             // A temporary Graphics is created so ScrollTo can measure row heights, and it is
             // disposed as soon as scrolling is done.
-            Graphics gP = base.CreateGraphics();
-            this.ScrollTo(gP, objItem);
-            gP.Dispose();
+            Graphics GP = base.CreateGraphics();
+            this.ScrollTo(GP, objItem);
+            GP.Dispose();
             this.Invalidate();
         }
 
@@ -300,39 +300,39 @@ namespace Zalvevik.WinControl {
         /// as the ones in PaintList, or hit testing and painting would place rows differently.
         /// </summary>
         protected Rectangle GetListItemsRectangle() {
-            Rectangle rectangle = this.m_rcBoundList;
+            Rectangle rcItems = this.m_rcBoundList;
             // In Schedule hosting, a header band is reserved whenever the title is hidden, even if
             // DisplayHeader is false, and the column count is not checked. This matches the offset
             // that PaintList uses for that host.
             if (this.HostControl == enumHostControl.Schedule) {
                 if (this.DisplayTitle && this.DisplayHeader) {
-                    rectangle.Y += this.TitleHeight + this.HeaderHeight;
-                    rectangle.Height -= this.TitleHeight + this.HeaderHeight;
+                    rcItems.Y += this.TitleHeight + this.HeaderHeight;
+                    rcItems.Height -= this.TitleHeight + this.HeaderHeight;
                 } else if (this.DisplayTitle && !this.DisplayHeader) {
-                    rectangle.Y += this.TitleHeight;
-                    rectangle.Height -= this.TitleHeight;
+                    rcItems.Y += this.TitleHeight;
+                    rcItems.Height -= this.TitleHeight;
                 } else {
-                    rectangle.Y += this.HeaderHeight;
-                    rectangle.Height -= this.HeaderHeight;
+                    rcItems.Y += this.HeaderHeight;
+                    rcItems.Height -= this.HeaderHeight;
                 }
-                rectangle.Y += this.m_nCustomHeaderHeight;
-                rectangle.Height -= this.m_nCustomHeaderHeight;
+                rcItems.Y += this.m_nCustomHeaderHeight;
+                rcItems.Height -= this.m_nCustomHeaderHeight;
             } else {
                 if (this.DisplayTitle) {
-                    rectangle.Y += this.TitleHeight;
-                    rectangle.Height -= this.TitleHeight;
+                    rcItems.Y += this.TitleHeight;
+                    rcItems.Height -= this.TitleHeight;
                 }
                 // Outside Schedule hosting, the header only takes space when it is shown and at
                 // least one column exists, which is the same test PaintList uses before painting
                 // it.
                 if (this.DisplayHeader && (this.Columns.Count > 0)) {
-                    rectangle.Y += this.HeaderHeight;
-                    rectangle.Height -= this.HeaderHeight;
+                    rcItems.Y += this.HeaderHeight;
+                    rcItems.Height -= this.HeaderHeight;
                 }
-                rectangle.Y += this.m_nCustomHeaderHeight;
-                rectangle.Height -= this.m_nCustomHeaderHeight;
+                rcItems.Y += this.m_nCustomHeaderHeight;
+                rcItems.Height -= this.m_nCustomHeaderHeight;
             }
-            return rectangle;
+            return rcItems;
         }
 
         /// <summary>
@@ -340,10 +340,10 @@ namespace Zalvevik.WinControl {
         /// first node, and an index past the last visible node returns null.
         /// </summary>
         protected virtual zalvevikNodeItem GetNodeFromIndex(Int32 nIndex) {
-            Int32 num = 0;
+            Int32 nPosition = 0;
             zalvevikNodeItem item = this.FindFirstNode();
-            while (num < nIndex && item != null) {
-                num++;
+            while (nPosition < nIndex && item != null) {
+                nPosition++;
                 item = item.NextVisibleNode();
             }
             return item;
@@ -357,14 +357,14 @@ namespace Zalvevik.WinControl {
             if (nodeFrom == null) {
                 return -1;
             }
-            Int32 num = 0;
+            Int32 nPosition = 0;
             zalvevikNodeItem item = this.FindFirstNode();
             while (item != null) {
                 if (nodeFrom == item) {
-                    return num;
+                    return nPosition;
                 }
                 item = item.NextVisibleNode();
-                num++;
+                nPosition++;
             }
             return -1;
         }
@@ -378,13 +378,13 @@ namespace Zalvevik.WinControl {
 
         [EditorBrowsable(EditorBrowsableState.Never), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), Bindable(false), Browsable(false), Localizable(true)]
         public int LineItemHeight(Graphics graphics, zalvevikNodeItem objItem) {
-            Int32 num = 0;
+            Int32 nHeight = 0;
             // The row's own font is used only when heights are Variable and the row has a font. In
             // every other case, all rows are measured with the default control font, so they share
             // one height apart from their offsets.
             Font font = (objItem.Font == null || this.ItemHeightType != enumItemHeightType.Variable) ? Control.DefaultFont : objItem.Font;
-            num = (((Int32) graphics.MeasureString("#", font).Height) + 6) + this.ItemHeightOffset + objItem.HeightOffset;
-            return Math.Max(MIN_LINEHEIGHT, num);
+            nHeight = (((Int32) graphics.MeasureString("#", font).Height) + 6) + this.ItemHeightOffset + objItem.HeightOffset;
+            return Math.Max(MIN_LINEHEIGHT, nHeight);
         }
 
         /// <summary>
@@ -395,18 +395,18 @@ namespace Zalvevik.WinControl {
         /// </summary>
         protected zalvevikNodeItem LastNodeInViewport(Graphics GP, zalvevikNodeItem objItem) {
             Int32 height = this.GetListItemsRectangle().Height;
-            Int32 num2 = 0;
-            Int32 num3 = 0;
+            Int32 nLineHeight = 0;
+            Int32 nTotalHeight = 0;
             if (objItem == null) {
                 objItem = this.m_topNodeItem;
             }
-            while (num3 <= height) {
+            while (nTotalHeight <= height) {
                 if (objItem == null) {
                     break;
                 }
-                num2 = this.LineItemHeight(GP, objItem);
-                num3 += num2;
-                if (num3 > height) {
+                nLineHeight = this.LineItemHeight(GP, objItem);
+                nTotalHeight += nLineHeight;
+                if (nTotalHeight > height) {
                     objItem = objItem.PrevVisibleNode();
                     break;
                 }
@@ -430,23 +430,23 @@ namespace Zalvevik.WinControl {
             if (this.m_topNodeItem == null) {
                 return null;
             }
-            Int32 num = 0;
-            Int32 num2 = 0;
+            Int32 nTotalHeight = 0;
+            Int32 nLineHeight = 0;
             Rectangle listItemsRectangle = this.GetListItemsRectangle();
             zalvevikNodeItem topNodeItem = this.m_topNodeItem;
             // A Graphics is needed only so LineItemHeight can measure text, and it is disposed on
             // both the found and the not-found path.
             Graphics graphics = base.CreateGraphics();
             rcLine = listItemsRectangle;
-            while (num <= listItemsRectangle.Height && topNodeItem != null) {
-                num2 = this.LineItemHeight(graphics, topNodeItem);
-                rcLine.Height = num2;
+            while (nTotalHeight <= listItemsRectangle.Height && topNodeItem != null) {
+                nLineHeight = this.LineItemHeight(graphics, topNodeItem);
+                rcLine.Height = nLineHeight;
                 if (rcLine.Contains(ptLocation)) {
                     graphics.Dispose();
                     return topNodeItem;
                 }
-                rcLine.Offset(0, num2);
-                num += num2;
+                rcLine.Offset(0, nLineHeight);
+                nTotalHeight += nLineHeight;
                 topNodeItem = topNodeItem.NextVisibleNode();
             }
             graphics.Dispose();
@@ -463,16 +463,16 @@ namespace Zalvevik.WinControl {
         /// </summary>
         protected virtual void NodesSorted(Boolean bSortAsc) {
             zalvevikNodeItem objItem = (this.m_currNodeItem == null) ? this.m_topNodeItem : this.m_currNodeItem;
-            Graphics gP = base.CreateGraphics();
-            this.m_topNodeItem = (bSortAsc) ? this.FirstNodeInViewport(gP, objItem) : this.FirstNodeInViewport(gP, this.LastNodeInViewport(gP, objItem));
+            Graphics GP = base.CreateGraphics();
+            this.m_topNodeItem = (bSortAsc) ? this.FirstNodeInViewport(GP, objItem) : this.FirstNodeInViewport(GP, this.LastNodeInViewport(GP, objItem));
             // The new top row's visible index is passed as a thumb position. The base
             // SetVScrollValue also commits and hides any open in-place edit before the view
             // changes.
             this.SetVScrollValue(this, ScrollEventType.ThumbPosition, this.GetIndexFromNode(this.m_topNodeItem), null);
             this.SortDirection = bSortAsc ? enumSortDirection.Ascend : enumSortDirection.Descend;
             this.Sorted = true;
-            gP.Dispose();
-            gP = null;
+            GP.Dispose();
+            GP = null;
             this.Invalidate();
         }
 
@@ -540,10 +540,10 @@ namespace Zalvevik.WinControl {
         /// </summary>
         public bool Sort(int[] arrayColumns) {
             bool bFound = false;
-            foreach (int num in arrayColumns) {
-                if ((num >= 0) && (num < this.Columns.Count)) {
+            foreach (int nColumn in arrayColumns) {
+                if ((nColumn >= 0) && (nColumn < this.Columns.Count)) {
                     bFound = true;
-                    this.SortColumn = num;
+                    this.SortColumn = nColumn;
                     break;
                 }
             }
@@ -763,23 +763,23 @@ namespace Zalvevik.WinControl {
         /// the given Graphics.
         /// </summary>
         protected void PaintList(Graphics graphics, Rectangle rect, NodeItemCollection objNodes, Int32 nXScroll) {
-            Rectangle rectangle = rect;
-            Rectangle rectangle2 = rect;
+            Rectangle rcPaint = rect;
+            Rectangle rcFull = rect;
             this.m_rcBoundList = rect;
-            Int32 num = 0;
-            Int32 num2 = 0;
+            Int32 nColumn = 0;
+            Int32 nRowsOffset = 0;
             // With FillList on, m_nLastVisible becomes the index of the rightmost visible column,
             // or -1 if none is visible. Example: visibility true, true, false gives 1. With
             // FillList off, it is always -1.
             if (this.FillList) {
-                num = this.Columns.Count - 1;
-                while (num >= 0) {
-                    if (this.Columns[num].Visible) {
-                        this.m_nLastVisible = num;
+                nColumn = this.Columns.Count - 1;
+                while (nColumn >= 0) {
+                    if (this.Columns[nColumn].Visible) {
+                        this.m_nLastVisible = nColumn;
                         break;
                     }
                     this.m_nLastVisible = -1;
-                    num--;
+                    nColumn--;
                 }
             } else {
                 this.m_nLastVisible = -1;
@@ -795,35 +795,35 @@ namespace Zalvevik.WinControl {
                 }
                 if (this.m_bmpList != null) {
                     Graphics gR = Graphics.FromImage(this.m_bmpList);
-                    rectangle = new Rectangle(0, 0, rect.Width, rect.Height);
-                    this.PaintCtrlBack(gR, rectangle, this.BackColor, this.m_clrBackColorTo, this.m_enumBackFillType);
-                    rectangle2 = rectangle;
+                    rcPaint = new Rectangle(0, 0, rect.Width, rect.Height);
+                    this.PaintCtrlBack(gR, rcPaint, this.BackColor, this.m_clrBackColorTo, this.m_enumBackFillType);
+                    rcFull = rcPaint;
                     // The row offset in Schedule hosting follows the same three cases as
                     // GetListItemsRectangle, so painted rows line up with hit testing.
                     if (this.DisplayTitle && this.DisplayHeader) {
-                        num2 = this.TitleHeight + this.HeaderHeight;
+                        nRowsOffset = this.TitleHeight + this.HeaderHeight;
                     } else if (this.DisplayTitle && !this.DisplayHeader) {
-                        num2 = this.TitleHeight;
+                        nRowsOffset = this.TitleHeight;
                     } else {
-                        num2 = this.HeaderHeight;
+                        nRowsOffset = this.HeaderHeight;
                     }
-                    this.PaintCtrlBack(gR, rectangle, this.BackColor, Color.Empty, enumFillType.Solid);
+                    this.PaintCtrlBack(gR, rcPaint, this.BackColor, Color.Empty, enumFillType.Solid);
                     if (this.DisplayTitle) {
-                        this.PaintTitle(gR, rectangle);
-                        rectangle.Y += this.TitleHeight;
-                        rectangle.Height -= this.TitleHeight;
+                        this.PaintTitle(gR, rcPaint);
+                        rcPaint.Y += this.TitleHeight;
+                        rcPaint.Height -= this.TitleHeight;
                     }
                     if (this.DisplayHeader && (this.Columns.Count > 0)) {
-                        this.PaintHeader(gR, rectangle, nXScroll);
-                        rectangle.Y += this.HeaderHeight;
-                        rectangle.Height -= this.HeaderHeight;
+                        this.PaintHeader(gR, rcPaint, nXScroll);
+                        rcPaint.Y += this.HeaderHeight;
+                        rcPaint.Height -= this.HeaderHeight;
                     }
                     // Layout restarts from the full bitmap rectangle, so the rows begin exactly at
-                    // num2, whatever the title and header painting did to rectangle.
-                    rectangle = rectangle2;
-                    rectangle.Y += num2;
-                    rectangle.Height -= num2;
-                    this.PaintItems(gR, rectangle, objNodes, nXScroll);
+                    // nRowsOffset, whatever the title and header painting did to rcPaint.
+                    rcPaint = rcFull;
+                    rcPaint.Y += nRowsOffset;
+                    rcPaint.Height -= nRowsOffset;
+                    this.PaintItems(gR, rcPaint, objNodes, nXScroll);
                     gR.Dispose();
                     // The copy to the screen is skipped when the area is 2 pixels or less in
                     // either direction.
@@ -833,22 +833,22 @@ namespace Zalvevik.WinControl {
                 }
             } else {
                 if (this.DisplayTitle) {
-                    this.PaintTitle(graphics, rectangle);
-                    rectangle.Y += this.TitleHeight;
-                    rectangle.Height -= this.TitleHeight;
+                    this.PaintTitle(graphics, rcPaint);
+                    rcPaint.Y += this.TitleHeight;
+                    rcPaint.Height -= this.TitleHeight;
                 }
                 if (this.DisplayHeader && (this.Columns.Count > 0)) {
-                    this.PaintHeader(graphics, rectangle, nXScroll);
-                    rectangle.Y += this.HeaderHeight;
-                    rectangle.Height -= this.HeaderHeight;
+                    this.PaintHeader(graphics, rcPaint, nXScroll);
+                    rcPaint.Y += this.HeaderHeight;
+                    rcPaint.Height -= this.HeaderHeight;
                 }
                 // A gradient background is painted only when both colors are set. Otherwise only
                 // the background image and the rows are drawn here.
                 if ((this.BackColor != Color.Empty) && (this.m_clrBackColorTo != Color.Empty)) {
-                    this.PaintCtrlBack(graphics, rectangle, this.BackColor, this.m_clrBackColorTo, this.m_enumBackFillType);
+                    this.PaintCtrlBack(graphics, rcPaint, this.BackColor, this.m_clrBackColorTo, this.m_enumBackFillType);
                 }
-                this.DrawBackgroundImage(graphics, rectangle);
-                this.PaintItems(graphics, rectangle, objNodes, nXScroll);
+                this.DrawBackgroundImage(graphics, rcPaint);
+                this.PaintItems(graphics, rcPaint, objNodes, nXScroll);
             }
         }
 
@@ -859,23 +859,23 @@ namespace Zalvevik.WinControl {
         /// GetListItemsRectangle leaves out the same band.
         /// </summary>
         protected void PaintList(Graphics graphics, Rectangle rect, NodeItemCollection objNodes, Int32 nXScroll, Int32 nHeaderHeight) {
-            Rectangle rectangle = rect;
-            Rectangle rectangle2 = rect;
+            Rectangle rcPaint = rect;
+            Rectangle rcFull = rect;
             this.m_rcBoundList = rect;
-            Int32 num = 0;
-            Int32 num2 = 0;
+            Int32 nColumn = 0;
+            Int32 nRowsOffset = 0;
             // A negative height is clamped to 0 before it is stored and used, so the row area
             // never grows upward.
             this.m_nCustomHeaderHeight = nHeaderHeight = Math.Max(0, nHeaderHeight);
             if (this.FillList) {
-                num = this.Columns.Count - 1;
-                while (num >= 0) {
-                    if (this.Columns[num].Visible) {
-                        this.m_nLastVisible = num;
+                nColumn = this.Columns.Count - 1;
+                while (nColumn >= 0) {
+                    if (this.Columns[nColumn].Visible) {
+                        this.m_nLastVisible = nColumn;
                         break;
                     }
                     this.m_nLastVisible = -1;
-                    num--;
+                    nColumn--;
                 }
             } else {
                 this.m_nLastVisible = -1;
@@ -889,34 +889,34 @@ namespace Zalvevik.WinControl {
                 }
                 if (this.m_bmpList != null) {
                     Graphics gR = Graphics.FromImage(this.m_bmpList);
-                    rectangle = new Rectangle(0, 0, rect.Width, rect.Height);
-                    this.PaintCtrlBack(gR, rectangle, this.BackColor, this.m_clrBackColorTo, this.m_enumBackFillType);
-                    rectangle2 = rectangle;
+                    rcPaint = new Rectangle(0, 0, rect.Width, rect.Height);
+                    this.PaintCtrlBack(gR, rcPaint, this.BackColor, this.m_clrBackColorTo, this.m_enumBackFillType);
+                    rcFull = rcPaint;
                     if (this.DisplayTitle && this.DisplayHeader) {
-                        num2 = this.TitleHeight + this.HeaderHeight;
+                        nRowsOffset = this.TitleHeight + this.HeaderHeight;
                     } else if (this.DisplayTitle && !this.DisplayHeader) {
-                        num2 = this.TitleHeight;
+                        nRowsOffset = this.TitleHeight;
                     } else {
-                        num2 = this.HeaderHeight;
+                        nRowsOffset = this.HeaderHeight;
                     }
-                    this.PaintCtrlBack(gR, rectangle, this.BackColor, Color.Empty, enumFillType.Solid);
+                    this.PaintCtrlBack(gR, rcPaint, this.BackColor, Color.Empty, enumFillType.Solid);
                     if (this.DisplayTitle) {
-                        this.PaintTitle(gR, rectangle);
-                        rectangle.Y += this.TitleHeight;
-                        rectangle.Height -= this.TitleHeight;
+                        this.PaintTitle(gR, rcPaint);
+                        rcPaint.Y += this.TitleHeight;
+                        rcPaint.Height -= this.TitleHeight;
                     }
                     if (this.DisplayHeader && (this.Columns.Count > 0)) {
-                        this.PaintHeader(gR, rectangle, nXScroll);
-                        rectangle.Y += this.HeaderHeight;
-                        rectangle.Height -= this.HeaderHeight;
+                        this.PaintHeader(gR, rcPaint, nXScroll);
+                        rcPaint.Y += this.HeaderHeight;
+                        rcPaint.Height -= this.HeaderHeight;
                     }
-                    rectangle = rectangle2;
+                    rcPaint = rcFull;
                     // The rows start below both the title and header band and the custom header
                     // band. Example: a 40-pixel title, a 20-pixel header and an nHeaderHeight of
                     // 10 put the rows at Y 70 in the bitmap.
-                    rectangle.Y += num2 + nHeaderHeight;
-                    rectangle.Height -= num2 + nHeaderHeight;
-                    this.PaintItems(gR, rectangle, objNodes, nXScroll);
+                    rcPaint.Y += nRowsOffset + nHeaderHeight;
+                    rcPaint.Height -= nRowsOffset + nHeaderHeight;
+                    this.PaintItems(gR, rcPaint, objNodes, nXScroll);
                     gR.Dispose();
                     if ((rect.Width > 2) && (rect.Height > 2)) {
                         graphics.DrawImageUnscaled(this.m_bmpList, rect);
@@ -924,24 +924,24 @@ namespace Zalvevik.WinControl {
                 }
             } else {
                 if (this.DisplayTitle) {
-                    this.PaintTitle(graphics, rectangle);
-                    rectangle.Y += this.TitleHeight;
-                    rectangle.Height -= this.TitleHeight;
+                    this.PaintTitle(graphics, rcPaint);
+                    rcPaint.Y += this.TitleHeight;
+                    rcPaint.Height -= this.TitleHeight;
                 }
                 if (this.DisplayHeader && (this.Columns.Count > 0)) {
-                    this.PaintHeader(graphics, rectangle, nXScroll);
-                    rectangle.Y += this.HeaderHeight;
-                    rectangle.Height -= this.HeaderHeight;
+                    this.PaintHeader(graphics, rcPaint, nXScroll);
+                    rcPaint.Y += this.HeaderHeight;
+                    rcPaint.Height -= this.HeaderHeight;
                 }
                 // The custom band is taken off after the title and header, so the background and
                 // rows start below it.
-                rectangle.Y += nHeaderHeight;
-                rectangle.Height -= nHeaderHeight;
+                rcPaint.Y += nHeaderHeight;
+                rcPaint.Height -= nHeaderHeight;
                 if ((this.BackColor != Color.Empty) && (this.m_clrBackColorTo != Color.Empty)) {
-                    this.PaintCtrlBack(graphics, rectangle, this.BackColor, this.m_clrBackColorTo, this.m_enumBackFillType);
+                    this.PaintCtrlBack(graphics, rcPaint, this.BackColor, this.m_clrBackColorTo, this.m_enumBackFillType);
                 }
-                this.DrawBackgroundImage(graphics, rectangle);
-                this.PaintItems(graphics, rectangle, objNodes, nXScroll);
+                this.DrawBackgroundImage(graphics, rcPaint);
+                this.PaintItems(graphics, rcPaint, objNodes, nXScroll);
             }
         }
 
