@@ -1,7 +1,7 @@
 /*
  * Works out where each part of a row goes in a list or tree control and paints the frame of the
  * list. LayoutTextAndImage takes a text size, an image size, their alignments and a relation, and
- * builds the text and image rectangles from SplitRectangle, GetOpositeRelation,
+ * builds the text and image rectangles from SplitRectangle, GetOppositeRelation,
  * ExpandRectangleBounds and AlignRectangle. The connector-line helpers (GetLevelPoint and the
  * horizontal and vertical start and end points) all find the plus/minus box the same way. They
  * first trim the row by HeightOffset, then shift it 14 pixels per nesting level, then call
@@ -335,7 +335,7 @@ namespace Zalvevik.WinControl
 		/// swapped flag for each one that is set. Example: ImageAboveText | ImageBeforeText gives
 		/// TextAboveImage | TextBeforeImage. Overlay gives Overlay.
 		/// </summary>
-		internal System.Windows.Forms.TextImageRelation GetOpositeRelation(System.Windows.Forms.TextImageRelation enumRelation)
+		internal System.Windows.Forms.TextImageRelation GetOppositeRelation(System.Windows.Forms.TextImageRelation enumRelation)
 		{
 			System.Windows.Forms.TextImageRelation enumResult = System.Windows.Forms.TextImageRelation.Overlay;
 			System.Windows.Forms.TextImageRelation enumTRelation = System.Windows.Forms.TextImageRelation.Overlay;
@@ -423,7 +423,7 @@ namespace Zalvevik.WinControl
 				// side. Example: ImageBeforeText with text aligned MiddleRight puts a text strip
 				// szText.Width wide at the right, and the image gets the left part. The out
 				// arguments are swapped so rcText receives the strip.
-				SplitRectangle(rcContent, szText, GetOpositeRelation(enumRelation), out rcText, out rcImage);
+				SplitRectangle(rcContent, szText, GetOppositeRelation(enumRelation), out rcText, out rcImage);
 			}
 			else
 			{

@@ -580,7 +580,7 @@ namespace Zalvevik.WinControl
                 PaintVertReversibleLine(p);
                 if(this.m_nDragColumn >= 0 && 
                     this.m_nDragColumn < this.Columns.Count)
-                    Columns[m_nDragColumn].Width = Math.Max(5, 
+                    Columns[m_nDragColumn].Width = Math.Max(MIN_COLUMNWIDTH, 
                         Columns[m_nDragColumn].Width + m_nDelta);
                 Cursor = m_tmpCursor;
                 Invalidate();

@@ -434,7 +434,7 @@ namespace Zalvevik.WinControl
             // counted before the first data column.
             if (nColumn == 0 && PreColumnType != enumPreColumnType.None)
             {
-				nPreColWidth = (int)PreColumnWidth;
+				nPreColWidth = PreColumnWidth;
 				nLineOffset += nPreColWidth;
             }
             // When the item shows a body, the cell area is shortened by HeightOffset so the body
@@ -621,7 +621,7 @@ namespace Zalvevik.WinControl
             
 			if (nColumn == 0 && PreColumnType != enumPreColumnType.None)
 			{
-				nPreColWidth = (int)PreColumnWidth;
+				nPreColWidth = PreColumnWidth;
 				nColumnWidth += nPreColWidth;
 			}
 			// Walks the same visible items the rows will print, at most nMaxItems, measuring each.
@@ -728,8 +728,8 @@ namespace Zalvevik.WinControl
             if (nColumn == 0 && PreColumnType != enumPreColumnType.None)
             {
                 rc.X = rect.X;
-                rc.Width = (int)PreColumnWidth;
-                nColumnWidth = (int)PreColumnWidth;
+                rc.Width = PreColumnWidth;
+                nColumnWidth = PreColumnWidth;
 
                 if (DisplayTitle)
                 {
@@ -756,7 +756,7 @@ namespace Zalvevik.WinControl
 
                 // With PrintPageControl on, the header uses its page colors and fill type. With it
                 // off, it uses the plain print header color with a solid fill.
-                PaintCtrlBack(graphics, rc, PrintPageControl ? HeaderBackColor : PrintHeaderBackColor, PrintPageControl ? HeaderBackColorMiddle : Color.Empty, PrintPageControl ? HeaderBackColorTo : Color.Empty, (enumFillType)(PrintPageControl ? HeaderFillType : enumFillType.Solid));
+                PaintCtrlBack(graphics, rc, PrintPageControl ? HeaderBackColor : PrintHeaderBackColor, PrintPageControl ? HeaderBackColorMiddle : Color.Empty, PrintPageControl ? HeaderBackColorTo : Color.Empty, PrintPageControl ? HeaderFillType : enumFillType.Solid);
                 PaintCtrlBorder(graphics, rc, HeaderBorder, m_clrBorderColor);
             }
 
@@ -805,7 +805,7 @@ namespace Zalvevik.WinControl
                             }
                         }
 
-                        PaintCtrlBack(graphics, rc, PrintPageControl ? HeaderBackColor : PrintHeaderBackColor, PrintPageControl ? HeaderBackColorMiddle : Color.Empty, PrintPageControl ? HeaderBackColorTo : Color.Empty, (enumFillType)(PrintPageControl ? HeaderFillType : enumFillType.Solid));
+                        PaintCtrlBack(graphics, rc, PrintPageControl ? HeaderBackColor : PrintHeaderBackColor, PrintPageControl ? HeaderBackColorMiddle : Color.Empty, PrintPageControl ? HeaderBackColorTo : Color.Empty, PrintPageControl ? HeaderFillType : enumFillType.Solid);
                         PrintHeaderText(graphics, rc, nn);
                         PaintCtrlBorder(graphics, rc, HeaderBorder, m_clrBorderColor);
                     }

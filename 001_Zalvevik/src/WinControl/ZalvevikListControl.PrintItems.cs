@@ -292,7 +292,7 @@ namespace Zalvevik.WinControl
                 // With columns shown, drawing is clipped to the first row's column 0 cell
                 // rectangle, stretched to the whole list height, so the lines stay inside that
                 // column. The graphics state is saved first so the clip can be restored.
-                rectNext = GetCellRect((zalvevikNodeItem)((zalvevikNodeItemInfo)arrayKeys[0]).m_objKey, rcList, 0, 0);
+                rectNext = GetCellRect(((zalvevikNodeItemInfo)arrayKeys[0]).m_objKey, rcList, 0, 0);
                 rectNext.Height = rcList.Height;
                 gs = graphics.Save();
                 graphics.SetClip(rectNext);
@@ -302,7 +302,7 @@ namespace Zalvevik.WinControl
                 //For Tree use temp list
                 for (i = 0; i < arrayKeys.Count; i++)
                 {
-                    nodeItem = (zalvevikNodeItem)((zalvevikNodeItemInfo)arrayKeys[i]).m_objKey;
+                    nodeItem = ((zalvevikNodeItemInfo)arrayKeys[i]).m_objKey;
                     //Get Node Level
                     nCurrLevel = GetLevel(nodeItem, 0);
                     //Check row level
@@ -371,7 +371,7 @@ namespace Zalvevik.WinControl
                         keyInfo = (zalvevikNodeItemInfo)arrayKeys[j];
                         if ((nodeItem.Parent == null && keyInfo.m_objKey.Parent == null) || nodeItem.Parent == keyInfo.m_objKey.Parent)
                         {
-                            nodeItemNext = (zalvevikNodeItem)((zalvevikNodeItemInfo)arrayKeys[j]).m_objKey;
+                            nodeItemNext = ((zalvevikNodeItemInfo)arrayKeys[j]).m_objKey;
                             break;
                         }
                         else
@@ -439,7 +439,7 @@ namespace Zalvevik.WinControl
                 //For Outline use mapNodeToRect
                 for (i = 0; i < arrayKeys.Count; i++)
                 {
-                    nodeItem = (zalvevikNodeItem)((zalvevikNodeItemInfo)arrayKeys[i]).m_objKey;
+                    nodeItem = ((zalvevikNodeItemInfo)arrayKeys[i]).m_objKey;
                     // bVisited marks a row that an earlier sibling's walk already reached as a
                     // leaf. Such a row draws no sibling line of its own.
                     bVisited = ((zalvevikNodeItemInfo)arrayKeys[i]).m_bVisited;
@@ -511,7 +511,7 @@ namespace Zalvevik.WinControl
                             keyInfo = (zalvevikNodeItemInfo)arrayKeys[j];
                             if ((nodeItem.Parent == null && keyInfo.m_objKey.Parent == null) || nodeItem.Parent == keyInfo.m_objKey.Parent)
                             {
-                                nodeItemNext = (zalvevikNodeItem)keyInfo.m_objKey;
+                                nodeItemNext = keyInfo.m_objKey;
                                 nMinLevel = j;
                                 // The walk runs through consecutive same-parent rows. A leaf is
                                 // marked visited and extends the run, and the first sibling with
@@ -528,7 +528,7 @@ namespace Zalvevik.WinControl
                                     {
                                         if (keyInfo.m_objKey.Nodes.Count == 0)
                                         {
-                                            nodeItemNext = (zalvevikNodeItem)keyInfo.m_objKey;
+                                            nodeItemNext = keyInfo.m_objKey;
                                             keyInfo.m_bVisited = true;
                                             // The changed info is written back into arrayKeys so
                                             // that later iterations read the new flag.
@@ -536,7 +536,7 @@ namespace Zalvevik.WinControl
                                         }
                                         else
                                         {
-                                            nodeItemNext = (zalvevikNodeItem)keyInfo.m_objKey;
+                                            nodeItemNext = keyInfo.m_objKey;
                                             keyInfo.m_bVisited = false;
                                             arrayKeys[nMinLevel] = keyInfo;
                                             break;

@@ -1210,7 +1210,7 @@ namespace Zalvevik.WinControl
 			{
 				// Widths below 5 are raised to 5: 0 or -20 store 5, while 30 stays 30. There is no
 				// upper bound.
-				m_nPreColumnWidth = Math.Max(5,value);
+				m_nPreColumnWidth = Math.Max(MIN_COLUMNWIDTH, value);
 				// The repaint follows the clamp, so the paint pass never sees a width under 5.
 				this.Invalidate();
 			}

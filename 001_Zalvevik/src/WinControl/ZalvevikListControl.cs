@@ -450,7 +450,7 @@ namespace Zalvevik.WinControl
 				// of the nearest ancestor that has one, else the end of the list.
 				objEndNodeItem = objNodeItem.NextNode;
 				if(objEndNodeItem == null)
-					objEndNodeItem = objNodeItem.NextVisibleBrach(objNodeItem);
+					objEndNodeItem = objNodeItem.NextVisibleBranch(objNodeItem);
 
 				objTestNodeItem = objTestNodeItem.NextVisibleNode();
 

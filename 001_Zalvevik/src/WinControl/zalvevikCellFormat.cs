@@ -49,7 +49,7 @@ namespace Zalvevik.WinControl
 		/// <summary>
 		/// Holds the combined handlers of PropertyChanged; it is null while no handler is attached.
 		/// </summary>
-		private PropChangeHandler q;
+		private PropChangeHandler m_eventPropertyChanged;
 		/// <summary>
 		/// In ImageIndex and Column, -1 means unset, and XMLString writes nothing for that value.
 		/// </summary>
@@ -70,14 +70,14 @@ namespace Zalvevik.WinControl
 			{
 				// Delegate.Combine appends the handler, so handlers run in the order they were
 				// added, and one added twice runs twice.
-				q = (PropChangeHandler) System.Delegate.Combine(q, value);
+				m_eventPropertyChanged = (PropChangeHandler) System.Delegate.Combine(m_eventPropertyChanged, value);
 			}
 
 			remove
 			{
-				// Delegate.Remove drops the last matching entry and leaves q unchanged if the
-				// handler is absent; removing the only handler sets q back to null.
-				q = (PropChangeHandler) System.Delegate.Remove(q, value);
+				// Delegate.Remove drops the last matching entry and leaves m_eventPropertyChanged unchanged if the
+				// handler is absent; removing the only handler sets m_eventPropertyChanged back to null.
+				m_eventPropertyChanged = (PropChangeHandler) System.Delegate.Remove(m_eventPropertyChanged, value);
 			}
 		}
 
@@ -183,9 +183,9 @@ namespace Zalvevik.WinControl
 		/// </summary>
 		public virtual void OnPropertyChanged(Property prop)
 		{
-			if ( q != null)
+			if ( m_eventPropertyChanged != null)
 			{
-				q(this, prop);
+				m_eventPropertyChanged(this, prop);
 			}
 		}
 

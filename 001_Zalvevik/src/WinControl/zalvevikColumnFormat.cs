@@ -63,13 +63,13 @@ namespace Zalvevik.WinControl
     /// Backing delegate for PropertyChanged. Add and remove are Synchronized, so concurrent
     /// subscriptions on one instance are serialised on the instance lock.
     /// </summary>
-    private PropChangeHandler p;
+    private PropChangeHandler m_eventPropertyChanged;
     public event PropChangeHandler PropertyChanged
     {
       [MethodImpl(MethodImplOptions.Synchronized)]
-      add { p += value; }
+      add { m_eventPropertyChanged += value; }
       [MethodImpl(MethodImplOptions.Synchronized)]
-      remove { p -= value; }
+      remove { m_eventPropertyChanged -= value; }
     }
 
     public zalvevikColumnFormat()
@@ -356,7 +356,7 @@ namespace Zalvevik.WinControl
     /// </summary>
     public virtual void OnPropertyChanged(Property prop)
     {
-      if (p != null) p(this, prop);
+      if (m_eventPropertyChanged != null) m_eventPropertyChanged(this, prop);
     }
   }
   #endregion 

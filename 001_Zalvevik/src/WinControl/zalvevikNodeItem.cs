@@ -413,7 +413,7 @@ namespace Zalvevik.WinControl
 					objReturn = objTest.NextNode;
 
 				if (objReturn == null)
-					objReturn = NextVisibleBrach(objTest);
+					objReturn = NextVisibleBranch(objTest);
 			}
 
 			return objReturn;
@@ -423,7 +423,7 @@ namespace Zalvevik.WinControl
 		/// Climbs ancestors. For C under B under root A, it returns B's next sibling if there is
 		/// one, otherwise A's next sibling, otherwise null.
 		/// </summary>
-		internal zalvevikNodeItem NextVisibleBrach(zalvevikNodeItem objItem)
+		internal zalvevikNodeItem NextVisibleBranch(zalvevikNodeItem objItem)
 		{
 			if (objItem == null) return null;
 
@@ -431,7 +431,7 @@ namespace Zalvevik.WinControl
 			if (objItem.Parent.NextNode != null) 
 				return objItem.Parent.NextNode;
 			
-			return NextVisibleBrach(objItem.Parent);
+			return NextVisibleBranch(objItem.Parent);
 		}
 
 		/// <summary>
