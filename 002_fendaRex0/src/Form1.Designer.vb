@@ -112,7 +112,7 @@ Partial Class Form1
         Me.optExpSidebar = New System.Windows.Forms.RadioButton
         Me.optExplNav = New System.Windows.Forms.RadioButton
         Me.optExplTool = New System.Windows.Forms.RadioButton
-        Me.optExpOlice = New System.Windows.Forms.RadioButton
+        Me.optExpOlive = New System.Windows.Forms.RadioButton
         Me.optExpBlue = New System.Windows.Forms.RadioButton
         Me.TabPage3 = New System.Windows.Forms.TabPage
         Me.Label6 = New System.Windows.Forms.Label
@@ -1321,7 +1321,7 @@ Partial Class Form1
         Me.GroupBox1.Controls.Add(Me.optExpSidebar)
         Me.GroupBox1.Controls.Add(Me.optExplNav)
         Me.GroupBox1.Controls.Add(Me.optExplTool)
-        Me.GroupBox1.Controls.Add(Me.optExpOlice)
+        Me.GroupBox1.Controls.Add(Me.optExpOlive)
         Me.GroupBox1.Controls.Add(Me.optExpBlue)
         Me.GroupBox1.Location = New System.Drawing.Point(284, 176)
         Me.GroupBox1.Name = "GroupBox1"
@@ -1363,16 +1363,16 @@ Partial Class Form1
         Me.optExplTool.Text = "Explorer - Toolbar"
         Me.optExplTool.UseVisualStyleBackColor = True
         '
-        'optExpOlice
+        'optExpOlive
         '
-        Me.optExpOlice.AutoSize = True
-        Me.optExpOlice.Location = New System.Drawing.Point(176, 18)
-        Me.optExpOlice.Name = "optExpOlice"
-        Me.optExpOlice.Size = New System.Drawing.Size(108, 18)
-        Me.optExpOlice.TabIndex = 1
-        Me.optExpOlice.TabStop = True
-        Me.optExpOlice.Text = "Explorer - Olive"
-        Me.optExpOlice.UseVisualStyleBackColor = True
+        Me.optExpOlive.AutoSize = True
+        Me.optExpOlive.Location = New System.Drawing.Point(176, 18)
+        Me.optExpOlive.Name = "optExpOlive"
+        Me.optExpOlive.Size = New System.Drawing.Size(108, 18)
+        Me.optExpOlive.TabIndex = 1
+        Me.optExpOlive.TabStop = True
+        Me.optExpOlive.Text = "Explorer - Olive"
+        Me.optExpOlive.UseVisualStyleBackColor = True
         '
         'optExpBlue
         '
@@ -2395,6 +2395,65 @@ Partial Class Form1
 
     End Sub
 
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents btnClose As System.Windows.Forms.Button
+    Friend WithEvents btnFeatures As System.Windows.Forms.Button
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents optExpSidebar As System.Windows.Forms.RadioButton
+    Friend WithEvents optExplNav As System.Windows.Forms.RadioButton
+    Friend WithEvents optExplTool As System.Windows.Forms.RadioButton
+    Friend WithEvents optExpOlive As System.Windows.Forms.RadioButton
+    Friend WithEvents optExpBlue As System.Windows.Forms.RadioButton
+    Friend WithEvents imgItemsSmall As System.Windows.Forms.ImageList
+    Friend WithEvents imgItemsLarge As System.Windows.Forms.ImageList
+    Friend WithEvents imgListLarge As System.Windows.Forms.ImageList
+    Friend WithEvents imgListSmall As System.Windows.Forms.ImageList
+    Friend WithEvents imgEmpty As System.Windows.Forms.ImageList
+    Friend WithEvents ZalvevikExplorerBarStyles As Zalvevik.WinControl.ExplorerBar.zalvevikExplorerBar
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+    Friend WithEvents ZalvevikExplorerBarFrames As Zalvevik.WinControl.ExplorerBar.zalvevikExplorerBar
+    Friend WithEvents ZalvevikExplorerList1 As Zalvevik.WinControl.ExplorerBar.zalvevikExplorerList
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents ZalvevikExplorerList2 As Zalvevik.WinControl.ExplorerBar.zalvevikExplorerList
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents RadioButton3 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
+    Friend WithEvents CheckBox2 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents ZalvevikExplorerBarMCDO As Zalvevik.WinControl.ExplorerBar.zalvevikExplorerBar
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents ImageListMCDO As System.Windows.Forms.ImageList
+    Friend WithEvents ImageListMask As System.Windows.Forms.ImageList
+    Friend WithEvents TabPage5 As System.Windows.Forms.TabPage
+    Friend WithEvents picTop As System.Windows.Forms.PictureBox
+    Friend WithEvents ZalvevikExplorerBarMasking As Zalvevik.WinControl.ExplorerBar.zalvevikExplorerBar
+    Friend WithEvents picPiece4 As System.Windows.Forms.PictureBox
+    Friend WithEvents picPiece3 As System.Windows.Forms.PictureBox
+    Friend WithEvents picPiece2 As System.Windows.Forms.PictureBox
+    Friend WithEvents picPiece1 As System.Windows.Forms.PictureBox
+    Friend WithEvents picBot As System.Windows.Forms.PictureBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents ZalvevikExplorerBarIntroCP As Zalvevik.WinControl.ExplorerBar.zalvevikExplorerBar
+    Friend WithEvents ZalvevikExplorerList3 As Zalvevik.WinControl.ExplorerBar.zalvevikExplorerList
+    Friend WithEvents ZalvevikExplorerList4 As Zalvevik.WinControl.ExplorerBar.zalvevikExplorerList
+    Friend WithEvents ImageListControlPanelL As System.Windows.Forms.ImageList
+    Friend WithEvents ImageListControlPanelS As System.Windows.Forms.ImageList
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents ZalvevikExplorerList5 As Zalvevik.WinControl.ExplorerBar.zalvevikExplorerList

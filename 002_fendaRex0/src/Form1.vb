@@ -78,7 +78,7 @@ Partial Public Class Form1
         ToolTipOL.Hide(ZalvevikExplorerBarIntroOL)
         'Only display flyovers for the SIX list that are on the control at initialisation,
         'using the last list as the marker for where the others start.
-        'NOTE: this different approach is necessary because of the limiitons of the TreeView control
+        'NOTE: this different approach is necessary because of the limitations of the TreeView control
         If e.ListIndex > -1 AndAlso e.ListIndex > ZalvevikExplorerBarIntroOL.FixedBars - 2 Then
             'Display the list name as the flyover
             ToolTipOL.Show(ZalvevikExplorerBarIntroOL.Lists(e.ListIndex).Title, ZalvevikExplorerBarIntroOL, tipAt)
@@ -98,7 +98,7 @@ Partial Public Class Form1
     ''' its handler attaches the Blue style and image lists; if optExpBlue is already checked,
     ''' CheckedChanged does not fire and the style set at design time stays.
     ''' </summary>
-    Private Sub ZalvevikExplorerBar1_FirstDraw(ByVal sender As System.Object, ByVal e As Zalvevik.WinControl.ExplorerBar.FirstDrawEventArgs) Handles ZalvevikExplorerBarStyles.FirstDraw
+    Private Sub ZalvevikExplorerBarStyles_FirstDraw(ByVal sender As System.Object, ByVal e As Zalvevik.WinControl.ExplorerBar.FirstDrawEventArgs) Handles ZalvevikExplorerBarStyles.FirstDraw
         Dim Lst As zalvevikExplorerList
         Dim Item As zalvevikExplorerItem
 
@@ -151,7 +151,7 @@ Partial Public Class Form1
         'Note: re-draw not required to change style
     End Sub
 
-    Private Sub optExpOlice_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optExpOlice.CheckedChanged
+    Private Sub optExpOlive_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optExpOlive.CheckedChanged
         Me.ZalvevikExplorerBarStyles.ControlStyle = Zalvevik.WinControl.ExplorerBar.enumControlStyle.Olive
         'Make sure correct imagelists attached for style
         Me.ZalvevikExplorerBarStyles.ItemImages = Me.imgItemsSmall
@@ -268,7 +268,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub PictureBoxDragMe_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxDragMe.MouseDown
         'If the user clicks the DIV toolbox icon (in position 10) then create a dragOUT process
-        'An item with a defiend ID (1) that will not be displayed on a list
+        'An item with a defined ID (1) that will not be displayed on a list
         Dim sourceItem As New zalvevikExplorerItem("Component Toolbox")
         'An icon for the item
         sourceItem.ImageIndex = 10
@@ -330,7 +330,7 @@ Partial Public Class Form1
     Private Sub ZalvevikExplorerBarMasking_FirstDraw(ByVal sender As System.Object, ByVal e As Zalvevik.WinControl.ExplorerBar.FirstDrawEventArgs) Handles ZalvevikExplorerBarMasking.FirstDraw
 
         ' The three zero components give black arrows.
-        Me.ZalvevikExplorerBarMasking.ArrowColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.ZalvevikExplorerBarMasking.ArrowColor = System.Drawing.Color.FromArgb(0, 0, 0)
         Me.ZalvevikExplorerBarMasking.ArrowOffset = New System.Drawing.Point(-17, -3)
         Me.ZalvevikExplorerBarMasking.BackColorTo = System.Drawing.Color.Empty
         Me.ZalvevikExplorerBarMasking.HighlightType = Zalvevik.WinControl.ExplorerBar.enumHighlightType.Image
@@ -338,8 +338,8 @@ Partial Public Class Form1
         ' skin.
         Me.ZalvevikExplorerBarMasking.MaskColor = System.Drawing.Color.Magenta
         Me.ZalvevikExplorerBarMasking.SmoothScroll = True
-        Me.ZalvevikExplorerBarMasking.ListBackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
-        Me.ZalvevikExplorerBarMasking.ListBackColorTo = System.Drawing.Color.FromArgb(CType(CType(176, Byte), Integer), CType(CType(196, Byte), Integer), CType(CType(222, Byte), Integer))
+        Me.ZalvevikExplorerBarMasking.ListBackColor = System.Drawing.Color.FromArgb(255, 255, 255)
+        Me.ZalvevikExplorerBarMasking.ListBackColorTo = System.Drawing.Color.FromArgb(176, 196, 222)
         Me.ZalvevikExplorerBarMasking.ListFont = New System.Drawing.Font("BookwomanSH", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         ' The header and footer images are read from picBot and picTop when this runs, so those
         ' picture boxes must hold images before the bar first draws.
@@ -352,12 +352,12 @@ Partial Public Class Form1
         Me.ZalvevikExplorerBarMasking.ListOutline = False
         Me.ZalvevikExplorerBarMasking.ListOutlineColor = System.Drawing.Color.Empty
         Me.ZalvevikExplorerBarMasking.ListTextIndent = 28
-        Me.ZalvevikExplorerBarMasking.ItemBackColor = System.Drawing.Color.FromArgb(CType(CType(176, Byte), Integer), CType(CType(196, Byte), Integer), CType(CType(222, Byte), Integer))
+        Me.ZalvevikExplorerBarMasking.ItemBackColor = System.Drawing.Color.FromArgb(176, 196, 222)
         ' Color.Empty is passed for the hover, select and border colours, so no explicit colour is
         ' set for those states.
         Me.ZalvevikExplorerBarMasking.ItemBackColorOver = System.Drawing.Color.Empty
         Me.ZalvevikExplorerBarMasking.ItemBackColorSelect = System.Drawing.Color.Empty
-        Me.ZalvevikExplorerBarMasking.ItemBackColorTo = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.ZalvevikExplorerBarMasking.ItemBackColorTo = System.Drawing.Color.FromArgb(255, 255, 255)
         Me.ZalvevikExplorerBarMasking.ItemBorderColor = System.Drawing.Color.Empty
         Me.ZalvevikExplorerBarMasking.ItemFont = New System.Drawing.Font("BookwomanSH", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.ZalvevikExplorerBarMasking.ItemFontOver = New System.Drawing.Font("BookwomanSH", 9.0!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))

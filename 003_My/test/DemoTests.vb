@@ -65,7 +65,7 @@ Public Class DemoTests
         Assert.Equal(enumControlStyle.Blue, styles.ControlStyle)
 
         Dim looks As New List(Of String)
-        For Each pick As String In New String() {"optExpOlice", "optExplTool", "optExplNav", "optExpSidebar", "optExpBlue", "optExpSidebar"}
+        For Each pick As String In New String() {"optExpOlive", "optExplTool", "optExplNav", "optExpSidebar", "optExpBlue", "optExpSidebar"}
             ClickCentre(Find(Of RadioButton)(demo, pick))
             Using picture As New Bitmap(styles.Width, styles.Height)
                 styles.DrawToBitmap(picture, New Rectangle(Point.Empty, styles.Size))
