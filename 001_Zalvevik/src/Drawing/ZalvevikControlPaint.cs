@@ -966,53 +966,53 @@ namespace Zalvevik.Drawing
                         // The same one-pixel lead before the left edge as in DrawBackground. The
                         // brush is sized from rcRegion, so where rgArea reaches beyond it the
                         // gradient repeats.
-                        Point pt1 = new Point(rcRegion.Left - 1, rcRegion.Top);
-                        Point pt2 = new Point(rcRegion.Right, rcRegion.Top);
-                        brush = new LinearGradientBrush(pt1, pt2, clrColorFrom, clrColorTo);
+                        Point ptHorzStart = new Point(rcRegion.Left - 1, rcRegion.Top);
+                        Point ptHorzEnd = new Point(rcRegion.Right, rcRegion.Top);
+                        brush = new LinearGradientBrush(ptHorzStart, ptHorzEnd, clrColorFrom, clrColorTo);
                         break;
                     case enumFillType.Vertical:
-                        Point pt3 = new Point(rcRegion.Left, rcRegion.Top - 1);
-                        Point pt4 = new Point(rcRegion.Left, rcRegion.Bottom);
-                        brush = new LinearGradientBrush(pt3, pt4, clrColorFrom, clrColorTo);
+                        Point ptVertStart = new Point(rcRegion.Left, rcRegion.Top - 1);
+                        Point ptVertEnd = new Point(rcRegion.Left, rcRegion.Bottom);
+                        brush = new LinearGradientBrush(ptVertStart, ptVertEnd, clrColorFrom, clrColorTo);
                         break;
                     case enumFillType.Diagonal:
                         // The colours are passed To then From, as in DrawBackground, so clrColorTo
                         // is at the top-left.
-                        Point pt5 = new Point(rcRegion.Left - 1, rcRegion.Top);
-                        Point pt6 = new Point(rcRegion.Right, rcRegion.Top);
-                        brush = new LinearGradientBrush(new Rectangle(pt5,
-                            new Size(pt6.X - pt5.X, rcRegion.Height)), clrColorTo, clrColorFrom,
+                        Point ptDiagStart = new Point(rcRegion.Left - 1, rcRegion.Top);
+                        Point ptDiagEnd = new Point(rcRegion.Right, rcRegion.Top);
+                        brush = new LinearGradientBrush(new Rectangle(ptDiagStart,
+                            new Size(ptDiagEnd.X - ptDiagStart.X, rcRegion.Height)), clrColorTo, clrColorFrom,
                             LinearGradientMode.ForwardDiagonal);
                         break;
                     case enumFillType.ReverseDiagonal:
-                        Point pt7 = new Point(rcRegion.Left - 1, rcRegion.Top);
-                        Point pt8 = new Point(rcRegion.Right, rcRegion.Top);
-                        brush = new LinearGradientBrush(new Rectangle(pt7,
-                            new Size(pt8.X - pt7.X, rcRegion.Height)), clrColorTo, clrColorFrom,
+                        Point ptRevDiagStart = new Point(rcRegion.Left - 1, rcRegion.Top);
+                        Point ptRevDiagEnd = new Point(rcRegion.Right, rcRegion.Top);
+                        brush = new LinearGradientBrush(new Rectangle(ptRevDiagStart,
+                            new Size(ptRevDiagEnd.X - ptRevDiagStart.X, rcRegion.Height)), clrColorTo, clrColorFrom,
                             LinearGradientMode.BackwardDiagonal);
                         break;
                     // Two mirrored half-width gradients that meet at the centre column, painted
                     // through a clip of rgArea.
                     case enumFillType.HorizontalBump:
-                        Point pt9 = new Point(rcRegion.Left - 1, rcRegion.Top);
-                        Point pt10 = new Point(rcRegion.Left + rcRegion.Width / 2, rcRegion.Top);
-                        Point pt11 = new Point(rcRegion.Right, rcRegion.Top);
+                        Point ptHorzBumpStart = new Point(rcRegion.Left - 1, rcRegion.Top);
+                        Point ptHorzBumpMiddle = new Point(rcRegion.Left + rcRegion.Width / 2, rcRegion.Top);
+                        Point ptHorzBumpEnd = new Point(rcRegion.Right, rcRegion.Top);
                         // Saving the state before SetClip lets Restore bring back the caller's
                         // clip exactly.
                         gs = graphics.Save();
                         graphics.SetClip(rgArea, CombineMode.Replace);
-                        using (brush = new LinearGradientBrush(pt9, pt10, clrColorFrom, clrColorTo))
+                        using (brush = new LinearGradientBrush(ptHorzBumpStart, ptHorzBumpMiddle, clrColorFrom, clrColorTo))
                         {
-                            pt9.Offset(1, 0);
-                            graphics.FillRectangle(brush, new Rectangle(pt9,
-                                new Size(pt10.X - pt9.X, rcRegion.Height)));
+                            ptHorzBumpStart.Offset(1, 0);
+                            graphics.FillRectangle(brush, new Rectangle(ptHorzBumpStart,
+                                new Size(ptHorzBumpMiddle.X - ptHorzBumpStart.X, rcRegion.Height)));
                         }
-                        pt10.Offset(-1, 0);
-                        using (brush = new LinearGradientBrush(pt10, pt11, clrColorTo, clrColorFrom))
+                        ptHorzBumpMiddle.Offset(-1, 0);
+                        using (brush = new LinearGradientBrush(ptHorzBumpMiddle, ptHorzBumpEnd, clrColorTo, clrColorFrom))
                         {
-                            pt10.Offset(1, 0);
-                            graphics.FillRectangle(brush, new Rectangle(pt10,
-                                new Size(pt11.X - pt10.X, rcRegion.Height)));
+                            ptHorzBumpMiddle.Offset(1, 0);
+                            graphics.FillRectangle(brush, new Rectangle(ptHorzBumpMiddle,
+                                new Size(ptHorzBumpEnd.X - ptHorzBumpMiddle.X, rcRegion.Height)));
                         }
                         // Restore must run before the case ends, or the caller's Graphics would
                         // keep rgArea as its clip.
@@ -1021,23 +1021,23 @@ namespace Zalvevik.Drawing
                         break;
                     // Splits at the middle row; otherwise the same as HorizontalBump.
                     case enumFillType.VerticalBump:
-                        Point pt12 = new Point(rcRegion.Left, rcRegion.Top - 1);
-                        Point pt13 = new Point(rcRegion.Left, rcRegion.Top + rcRegion.Height / 2);
-                        Point pt14 = new Point(rcRegion.Left, rcRegion.Bottom);
+                        Point ptVertBumpStart = new Point(rcRegion.Left, rcRegion.Top - 1);
+                        Point ptVertBumpMiddle = new Point(rcRegion.Left, rcRegion.Top + rcRegion.Height / 2);
+                        Point ptVertBumpEnd = new Point(rcRegion.Left, rcRegion.Bottom);
                         gs = graphics.Save();
                         graphics.SetClip(rgArea, CombineMode.Replace);
-                        using (brush = new LinearGradientBrush(pt12, pt13, clrColorFrom, clrColorTo))
+                        using (brush = new LinearGradientBrush(ptVertBumpStart, ptVertBumpMiddle, clrColorFrom, clrColorTo))
                         {
-                            pt12.Offset(0, 1);
-                            graphics.FillRectangle(brush, new Rectangle(pt12,
-                                new Size(rcRegion.Width, pt13.Y - pt12.Y)));
+                            ptVertBumpStart.Offset(0, 1);
+                            graphics.FillRectangle(brush, new Rectangle(ptVertBumpStart,
+                                new Size(rcRegion.Width, ptVertBumpMiddle.Y - ptVertBumpStart.Y)));
                         }
-                        pt13.Offset(0, -1);
-                        using (brush = new LinearGradientBrush(pt13, pt14, clrColorTo, clrColorFrom))
+                        ptVertBumpMiddle.Offset(0, -1);
+                        using (brush = new LinearGradientBrush(ptVertBumpMiddle, ptVertBumpEnd, clrColorTo, clrColorFrom))
                         {
-                            pt13.Offset(0, 1);
-                            graphics.FillRectangle(brush, new Rectangle(pt13,
-                                new Size(rcRegion.Width, pt14.Y - pt13.Y)));
+                            ptVertBumpMiddle.Offset(0, 1);
+                            graphics.FillRectangle(brush, new Rectangle(ptVertBumpMiddle,
+                                new Size(rcRegion.Width, ptVertBumpEnd.Y - ptVertBumpMiddle.Y)));
                         }
                         graphics.Restore(gs);
                         brush = null;
@@ -1045,49 +1045,49 @@ namespace Zalvevik.Drawing
                     // Four diagonal quadrant gradients that meet in clrColorTo at the centre, as
                     // in DrawBackground, but clipped to rgArea.
                     case enumFillType.Diamond:
-                        Point pt15 = new Point(rcRegion.Left, rcRegion.Top);
-                        Point pt16 = new Point(rcRegion.Left + rcRegion.Width / 2, rcRegion.Top);
-                        Point pt17 = new Point(rcRegion.Left, rcRegion.Top + rcRegion.Height / 2);
-                        Point pt18 = new Point(rcRegion.Left + rcRegion.Width / 2, rcRegion.Top + rcRegion.Height / 2);
-                        Point pt19 = new Point(rcRegion.Right, rcRegion.Top);
-                        Point pt20 = new Point(rcRegion.Right, rcRegion.Bottom);
+                        Point ptTopLeft = new Point(rcRegion.Left, rcRegion.Top);
+                        Point ptTopMiddle = new Point(rcRegion.Left + rcRegion.Width / 2, rcRegion.Top);
+                        Point ptMiddleLeft = new Point(rcRegion.Left, rcRegion.Top + rcRegion.Height / 2);
+                        Point ptMiddle = new Point(rcRegion.Left + rcRegion.Width / 2, rcRegion.Top + rcRegion.Height / 2);
+                        Point ptTopRight = new Point(rcRegion.Right, rcRegion.Top);
+                        Point ptBottomRight = new Point(rcRegion.Right, rcRegion.Bottom);
                         gs = graphics.Save();
                         graphics.SetClip(rgArea, CombineMode.Replace);
-                        pt15.Offset(-1, 0);
-                        using (brush = new LinearGradientBrush(new Rectangle(pt15,
-                            new Size(pt18.X - pt15.X, pt18.Y - pt15.Y)), clrColorFrom, clrColorTo,
+                        ptTopLeft.Offset(-1, 0);
+                        using (brush = new LinearGradientBrush(new Rectangle(ptTopLeft,
+                            new Size(ptMiddle.X - ptTopLeft.X, ptMiddle.Y - ptTopLeft.Y)), clrColorFrom, clrColorTo,
                             LinearGradientMode.ForwardDiagonal))
                         {
-                            pt15.Offset(1, 0);
-                            graphics.FillRectangle(brush, new Rectangle(pt15,
-                                new Size(pt18.X - pt15.X, pt18.Y - pt15.Y)));
+                            ptTopLeft.Offset(1, 0);
+                            graphics.FillRectangle(brush, new Rectangle(ptTopLeft,
+                                new Size(ptMiddle.X - ptTopLeft.X, ptMiddle.Y - ptTopLeft.Y)));
                         }
-                        pt16.Offset(-1, 0);
-                        using (brush = new LinearGradientBrush(new Rectangle(pt16,
-                            new Size(pt19.X - pt16.X, pt17.Y - pt16.Y)), clrColorFrom, clrColorTo,
+                        ptTopMiddle.Offset(-1, 0);
+                        using (brush = new LinearGradientBrush(new Rectangle(ptTopMiddle,
+                            new Size(ptTopRight.X - ptTopMiddle.X, ptMiddleLeft.Y - ptTopMiddle.Y)), clrColorFrom, clrColorTo,
                             LinearGradientMode.BackwardDiagonal))
                         {
-                            pt16.Offset(1, 0);
-                            graphics.FillRectangle(brush, new Rectangle(pt16,
-                                new Size(pt19.X - pt16.X, pt17.Y - pt16.Y)));
+                            ptTopMiddle.Offset(1, 0);
+                            graphics.FillRectangle(brush, new Rectangle(ptTopMiddle,
+                                new Size(ptTopRight.X - ptTopMiddle.X, ptMiddleLeft.Y - ptTopMiddle.Y)));
                         }
-                        pt17.Offset(-1, 0);
-                        using (brush = new LinearGradientBrush(new Rectangle(pt17,
-                            new Size(pt18.X - pt17.X, pt20.Y - pt17.Y)), clrColorTo, clrColorFrom,
+                        ptMiddleLeft.Offset(-1, 0);
+                        using (brush = new LinearGradientBrush(new Rectangle(ptMiddleLeft,
+                            new Size(ptMiddle.X - ptMiddleLeft.X, ptBottomRight.Y - ptMiddleLeft.Y)), clrColorTo, clrColorFrom,
                             LinearGradientMode.BackwardDiagonal))
                         {
-                            pt17.Offset(1, 0);
-                            graphics.FillRectangle(brush, new Rectangle(pt17,
-                                new Size(pt18.X - pt17.X, pt20.Y - pt17.Y)));
+                            ptMiddleLeft.Offset(1, 0);
+                            graphics.FillRectangle(brush, new Rectangle(ptMiddleLeft,
+                                new Size(ptMiddle.X - ptMiddleLeft.X, ptBottomRight.Y - ptMiddleLeft.Y)));
                         }
-                        pt18.Offset(-1, 0);
-                        using (brush = new LinearGradientBrush(new Rectangle(pt18,
-                            new Size(pt19.X - pt18.X, pt20.Y - pt18.Y)), clrColorTo, clrColorFrom,
+                        ptMiddle.Offset(-1, 0);
+                        using (brush = new LinearGradientBrush(new Rectangle(ptMiddle,
+                            new Size(ptTopRight.X - ptMiddle.X, ptBottomRight.Y - ptMiddle.Y)), clrColorTo, clrColorFrom,
                             LinearGradientMode.ForwardDiagonal))
                         {
-                            pt18.Offset(1, 0);
-                            graphics.FillRectangle(brush, new Rectangle(pt18,
-                                new Size(pt19.X - pt18.X, pt20.Y - pt18.Y)));
+                            ptMiddle.Offset(1, 0);
+                            graphics.FillRectangle(brush, new Rectangle(ptMiddle,
+                                new Size(ptTopRight.X - ptMiddle.X, ptBottomRight.Y - ptMiddle.Y)));
                         }
                         graphics.Restore(gs);
                         brush = null;
@@ -1095,13 +1095,13 @@ namespace Zalvevik.Drawing
                     // A four-corner path gradient from clrColorFrom at the corners to clrColorTo
                     // at the centre, clipped to rgArea.
                     case enumFillType.Pyramid:
-                        Point pt21 = new Point(rcRegion.Left, rcRegion.Top);
-                        Point pt22 = new Point(rcRegion.Right, rcRegion.Top);
-                        Point pt23 = new Point(rcRegion.Right, rcRegion.Bottom);
-                        Point pt24 = new Point(rcRegion.Left, rcRegion.Bottom);
+                        Point ptPyramidTopLeft = new Point(rcRegion.Left, rcRegion.Top);
+                        Point ptPyramidTopRight = new Point(rcRegion.Right, rcRegion.Top);
+                        Point ptPyramidBottomRight = new Point(rcRegion.Right, rcRegion.Bottom);
+                        Point ptPyramidBottomLeft = new Point(rcRegion.Left, rcRegion.Bottom);
                         gs = graphics.Save();
                         graphics.SetClip(rgArea, CombineMode.Replace);
-                        using (PathGradientBrush pgbrush = new PathGradientBrush(new Point[]{pt21, pt22, pt23, pt24}))
+                        using (PathGradientBrush pgbrush = new PathGradientBrush(new Point[]{ptPyramidTopLeft, ptPyramidTopRight, ptPyramidBottomRight, ptPyramidBottomLeft}))
                         {
                             pgbrush.CenterColor = clrColorTo;
                             pgbrush.SurroundColors = new Color[]{clrColorFrom, clrColorFrom,

@@ -523,11 +523,11 @@ namespace Zalvevik.Printing
         private int GetBottomMargin(System.Drawing.Printing.PrintPageEventArgs pdc)
         {
             double nPrintMarginBottom;
-            int nLogicalnPrintMarginBottom;
+            int nLogicalPrintMarginBottom;
             int nRetour;
             nPrintMarginBottom = Math.Max(PrintMarginBottom, 0.0);
-            nLogicalnPrintMarginBottom = ConvertToULogicals(nPrintMarginBottom);
-            nRetour = Math.Max(GetBottomOffset(pdc), nLogicalnPrintMarginBottom);
+            nLogicalPrintMarginBottom = ConvertToULogicals(nPrintMarginBottom);
+            nRetour = Math.Max(GetBottomOffset(pdc), nLogicalPrintMarginBottom);
             return nRetour;
         }
 

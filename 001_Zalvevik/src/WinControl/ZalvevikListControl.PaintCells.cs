@@ -823,7 +823,7 @@ namespace Zalvevik.WinControl {
 		/// </summary>
 		private int PaintHeaderClip(Graphics graphics, Rectangle rect, int nCount) 
 		{
-			int nWith = 0;
+			int nWidth = 0;
 			int imageIndex = -1;
 			Image image = null;
 			ContentAlignment imageAlign = ContentAlignment.MiddleCenter; 
@@ -838,10 +838,10 @@ namespace Zalvevik.WinControl {
 				image = ImageList.Images[imageIndex];
 			
 				imageAlign = ConvertAlignment(Columns[nCount].ImageAlign, HeaderAlign);
-				nWith = PaintImageInRect(graphics, rect, image, imageAlign, HeaderImageOffset);
+				nWidth = PaintImageInRect(graphics, rect, image, imageAlign, HeaderImageOffset);
 			}
 
-			return nWith;
+			return nWidth;
 		}
 
 		/// <summary>

@@ -859,7 +859,7 @@ namespace Zalvevik.WinControl
 
             ContentAlignment enumContAlignText = ContentAlignment.MiddleLeft;
             ContentAlignment enumContAlignImg  = ContentAlignment.MiddleLeft;
-            Point ptoOffsetText                = Point.Empty;
+            Point ptOffsetText                = Point.Empty;
 
             strF.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.None;
 
@@ -873,7 +873,7 @@ namespace Zalvevik.WinControl
             {
                 // AlignmentOffset is applied to the text area after indentation and the marker,
                 // and the image is positioned inside that moved area as well.
-                ptoOffsetText = colForm.AlignmentOffset;
+                ptOffsetText = colForm.AlignmentOffset;
 
                 enumContAlignText = ConvertAlignment(colForm.TextAlign, ContentAlignment.MiddleLeft);
                 // Text alignment defaults to MiddleLeft. The image alignment comes from the cell
@@ -954,7 +954,7 @@ namespace Zalvevik.WinControl
             } // if
 
             // Font Offset
-            rectLine.Offset(ptoOffsetText);
+            rectLine.Offset(ptOffsetText);
 
             // Image order: the selected image while the item is selected, then the cell format's
             // image, then the item's image. An index outside the ImageList passes to the next

@@ -326,13 +326,13 @@ namespace Zalvevik.WinControl
     private void DrawBackgroundImage(Graphics graphics, Rectangle rcBack)
     {
       Rectangle rcReal = Rectangle.Empty;
-      Rectangle layOutrecto = Rectangle.Empty;
+      Rectangle rcLayout = Rectangle.Empty;
       Rectangle backGround = Rectangle.Empty;
       ImageAttributes ia = null;
 
       if (this.BackgroundImage != null)
       {
-        layOutrecto = this.LayoutBackgroundImage(rcBack, this.BackgroundImage, this.BackgroundImageLayout);
+        rcLayout = this.LayoutBackgroundImage(rcBack, this.BackgroundImage, this.BackgroundImageLayout);
 
         if (this.BackgroundImageLayout == ImageLayout.Tile)
         {
@@ -343,20 +343,20 @@ namespace Zalvevik.WinControl
             return;
           }
         }
-        else if (rcBack.Contains(layOutrecto) == false)
+        else if (rcBack.Contains(rcLayout) == false)
         {
           // Stretch and Zoom scale the whole image into the part of the layout rectangle that lies
           // inside rcBack.
           if (this.BackgroundImageLayout == ImageLayout.Stretch || this.BackgroundImageLayout == ImageLayout.Zoom)
           {
-            layOutrecto.Intersect(rcBack);
-            graphics.DrawImage(this.BackgroundImage, layOutrecto);
+            rcLayout.Intersect(rcBack);
+            graphics.DrawImage(this.BackgroundImage, rcLayout);
             return;
           }
           else if (this.BackgroundImageLayout == ImageLayout.None)
           {
             // None draws the image's top-left pixels, unscaled, at the visible part of the layout.
-            backGround = layOutrecto;
+            backGround = rcLayout;
             backGround.Intersect(rcBack);
             graphics.DrawImage(this.BackgroundImage, backGround, 0, 0, backGround.Width, backGround.Height, GraphicsUnit.Pixel);
             return;
@@ -364,12 +364,12 @@ namespace Zalvevik.WinControl
           else
           {
             //Center
-            backGround = layOutrecto;
+            backGround = rcLayout;
             // The source offset is how far the visible part starts inside the layout. Example: a
             // 200-pixel-wide image centred in a 100-pixel area at X 0 has layout X -50, so source
             // pixels 50 to 149 are drawn.
             backGround.Intersect(rcBack);
-            rcReal = new Rectangle(new Point(backGround.X - layOutrecto.X, backGround.Y - layOutrecto.Y), backGround.Size);
+            rcReal = new Rectangle(new Point(backGround.X - rcLayout.X, backGround.Y - rcLayout.Y), backGround.Size);
             graphics.DrawImage(this.BackgroundImage, backGround, rcReal.X, rcReal.Y, rcReal.Width, rcReal.Height, GraphicsUnit.Pixel);
             return;
           }
@@ -380,7 +380,7 @@ namespace Zalvevik.WinControl
           // of transparent ones, so no faint border appears around the image.
           ia = new ImageAttributes();
           ia.SetWrapMode(WrapMode.TileFlipXY);
-          graphics.DrawImage(this.BackgroundImage, layOutrecto, 0, 0, this.BackgroundImage.Width, this.BackgroundImage.Height, GraphicsUnit.Pixel, ia);
+          graphics.DrawImage(this.BackgroundImage, rcLayout, 0, 0, this.BackgroundImage.Width, this.BackgroundImage.Height, GraphicsUnit.Pixel, ia);
           ia.Dispose();
         }
       }
